@@ -38,6 +38,8 @@ Module MainModule
         SingleSpeciesDirectory = ApplicationDirectory + "\Single Species Projects\"
         SpaceAndRiskDirectory = ApplicationDirectory + "\Space and Risk Projects\"
         ApplicationFilesDirectory = ApplicationDirectory + "\Application Files\"
+        System.IO.Directory.CreateDirectory(SingleSpeciesDirectory)
+        System.IO.Directory.CreateDirectory(SpaceAndRiskDirectory)
 
         Dim SF As New SetupForm
         SF.Show()

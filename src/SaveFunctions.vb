@@ -548,7 +548,7 @@ Friend NotInheritable Class SaveFunctions
     ''' </summary>
     Friend Shared Sub SaveStochastic_TOTAL_N(ByVal SR As StochasticResults)
         Dim str_FullPath As String = GetStochasticPath() & "TOTAL_N"
-        SaveMatrixAsCsv(Addition(SR.g_a_RawMaleN, SR.g_a_RawFemaleN), str_FullPath)
+        SaveMatrixAsCsv(ArrayFunctions.Addition(SR.g_a_RawMaleN, SR.g_a_RawFemaleN), str_FullPath)
     End Sub
     Friend Shared Sub SaveStochastic_MALE_N(ByVal SR As StochasticResults)
         ' The same base path holds two files: the serialized means under the bare name and the raw
@@ -574,7 +574,7 @@ Friend NotInheritable Class SaveFunctions
     ''' </summary>
     Friend Shared Sub SaveStochastic_TOTAL_DEATHS(ByVal SR As StochasticResults)
         Dim str_FullPath As String = GetStochasticPath() & "TOTAL_DEATHS"
-        SaveMatrixAsCsv(Addition(SR.g_a_RawMaleDeaths, SR.g_a_RawFemaleDeaths), str_FullPath)
+        SaveMatrixAsCsv(ArrayFunctions.Addition(SR.g_a_RawMaleDeaths, SR.g_a_RawFemaleDeaths), str_FullPath)
     End Sub
     Friend Shared Sub SaveStochastic_MALE_DEATHS(ByVal SR As StochasticResults)
         Dim str_FullPath As String = GetStochasticPath() & "MALE_DEATHS"

@@ -165,18 +165,18 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     ''' These combo boxes are created with the form but are not added to components, so the
     ''' Dispose override above does not dispose them.
     ''' </summary>
-    Private cmbx_Included As New ComboBox
-    Private cmbx_Excluded As New System.Windows.Forms.ComboBox
-    Private cmbx_UnknownSex As New System.Windows.Forms.ComboBox
-    Private cmbx_ModelMaleData As New ComboBox
-    Private cmbx_ImportExport1 As New System.Windows.Forms.ComboBox
-    Private cmbx_ImportExport2 As New System.Windows.Forms.ComboBox
-    Private cmbx_ImportExport3 As New System.Windows.Forms.ComboBox
-    Private cmbx_Catastrophes1 As New System.Windows.Forms.ComboBox
-    Private cmbx_Catastrophes2 As New System.Windows.Forms.ComboBox
-    Private cmbx_Inbreeding1 As New System.Windows.Forms.ComboBox
-    Private cmbx_Inbreeding2 As New System.Windows.Forms.ComboBox
-    Private cmbx_SA_Options1 As New System.Windows.Forms.ComboBox
-    Private cmbx_SA_Options2 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_Included As New ComboBox
+    Private WithEvents cmbx_Excluded As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_UnknownSex As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_ModelMaleData As New ComboBox
+    Private WithEvents cmbx_ImportExport1 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_ImportExport2 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_ImportExport3 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_Catastrophes1 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_Catastrophes2 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_Inbreeding1 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_Inbreeding2 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_SA_Options1 As New System.Windows.Forms.ComboBox
+    Private WithEvents cmbx_SA_Options2 As New System.Windows.Forms.ComboBox
 
 End Class

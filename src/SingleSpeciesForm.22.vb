@@ -197,8 +197,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     ''' Never clamps at the maximum: a step past it wraps the bar back to zero. For example,
     ''' with a maximum of 100 and a value of 95, an increment of 10 gives 0, not 100.
     ''' </summary>
-    Private Sub IProgressBar_Increment(ByVal i_Increment As Integer) _
-                                       Implements IProgressBar.Increment
+    Private Sub IProgressBar_Increment(ByVal i_Increment As Integer)
 
         'Increment the progress bar
 

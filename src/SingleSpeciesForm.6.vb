@@ -62,19 +62,6 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     Private WithEvents lbl_GM_PopMK2 As System.Windows.Forms.Label
     Private WithEvents btn_GM_PopMK As System.Windows.Forms.Button
     Private WithEvents tsmi_FileExit As System.Windows.Forms.ToolStripMenuItem
-    Private WithEvents cmbx_Included As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_Excluded As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_UnknownSex As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_ModelMaleData As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_ImportExport1 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_ImportExport2 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_ImportExport3 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_Catastrophes1 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_Catastrophes2 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_Inbreeding1 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_Inbreeding2 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_SA_Options1 As System.Windows.Forms.ComboBox
-    Private WithEvents cmbx_SA_Options2 As System.Windows.Forms.ComboBox
 #End Region ' Controls
 
     ''' <summary>

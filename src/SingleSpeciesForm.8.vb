@@ -7,6 +7,44 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 #Region "Extract Studbook"
 
     ''' <summary>
+    ''' Reads the fecundity, mortality and analysis windows into SI and hands back the three
+    ''' institution choices. Returns True, after a message, when a date or a choice is refused.
+    ''' </summary>
+    Private Function ExtractGetInput(ByVal SI As StudbookImporter, ByRef str_FecInst As String, ByRef str_MortInst As String, ByRef str_AnalysisInst As String) As Boolean
+        If ExtractGetDate("fecundity start", tbx_FecStartDateMo, tbx_FecStartDateDay, tbx_FecStartDateYear, SI.g_dte_FecStartDate) Then Return True
+        If ExtractGetDate("fecundity end", tbx_FecEndDateMo, tbx_FecEndDateDay, tbx_FecEndDateYear, SI.g_dte_FecEndDate) Then Return True
+        If ExtractGetDate("mortality start", tbx_MortStartDateMo, tbx_MortStartDateDay, tbx_MortStartDateYear, SI.g_dte_MortStartDate) Then Return True
+        If ExtractGetDate("mortality end", tbx_MortEndDateMonth, tbx_MortEndDateDay, tbx_MortEndDateYear, SI.g_dte_MortEndDate) Then Return True
+        If ExtractGetDate("analysis", tbx_AnalysisDateMo, tbx_AnalysisDateDay, tbx_AnalysisDateYear, SI.g_dte_AnalysisDate) Then Return True
+        If SI.g_dte_FecEndDate < SI.g_dte_FecStartDate Then
+            MsgExc("Studbook Extraction", Messages.DateAfterDate("fecundity end", "fecundity start"))
+            Return True
+        End If
+        If SI.g_dte_MortEndDate < SI.g_dte_MortStartDate Then
+            MsgExc("Studbook Extraction", Messages.DateAfterDate("mortality end", "mortality start"))
+            Return True
+        End If
+        str_FecInst = cmbx_FecInstitution.Text
+        str_MortInst = cmbx_MortInstitution.Text
+        str_AnalysisInst = cmbx_AnalysisInstitution.Text
+        If str_FecInst = "" Or str_MortInst = "" Or str_AnalysisInst = "" Then
+            MsgExc("Studbook Extraction", Messages.SelectField("the institutions for each window"))
+            Return True
+        End If
+        Return False
+    End Function
+
+    Private Function ExtractGetDate(ByVal str_Description As String, ByVal tbx_Mo As TextBox, ByVal tbx_Day As TextBox, ByVal tbx_Year As TextBox, ByRef dte_Date As Date) As Boolean
+        Try
+            dte_Date = New Date(CInt(tbx_Year.Text), CInt(tbx_Mo.Text), CInt(tbx_Day.Text))
+        Catch ex As Exception
+            MsgExc("Studbook Extraction", Messages.ValidField(str_Description & " date"))
+            Return True
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>
     ''' Returns True when the user cancels either dialog; the ByRef paths set before the cancel keep
     ''' their values.
     ''' </summary>
