@@ -79,6 +79,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
             ' SD is replaced before any loader runs, so every Load starts from a new StudbookData.
             SD = New StudbookData
+            CreateGridHandles(Me)
             LoadUIInit()
             Me.IProgressBar_Increment(10)
 
@@ -146,5 +147,16 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             Me.Cursor = Cur
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono's DataGrid refuses CurrentRowIndex until it has a handle, and grids on pages not yet
+    ''' shown have none; the _Create routines set it, so every grid gets its handle first.
+    ''' </summary>
+    Private Shared Sub CreateGridHandles(ByVal ctl As Control)
+        For Each c As Control In ctl.Controls
+            If TypeOf c Is DataGrid Then Dim h As IntPtr = c.Handle
+            CreateGridHandles(c)
+        Next
     End Sub
 End Class

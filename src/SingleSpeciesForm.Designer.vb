@@ -2286,7 +2286,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         Me.lbl_SpeciesBiology.Location = New System.Drawing.Point(10, 10)
         Me.lbl_SpeciesBiology.Name = "lbl_SpeciesBiology"
-        Me.lbl_SpeciesBiology.Size = New System.Drawing.Size(340, 20)
+        Me.lbl_SpeciesBiology.Size = New System.Drawing.Size(380, 20)
         Me.lbl_SpeciesBiology.TabIndex = 0
         Me.lbl_SpeciesBiology.Text = "Species Biology"
         '
@@ -2295,14 +2295,14 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Me.dg_SpeciesBiology.CaptionVisible = False
         Me.dg_SpeciesBiology.Location = New System.Drawing.Point(10, 35)
         Me.dg_SpeciesBiology.Name = "dg_SpeciesBiology"
-        Me.dg_SpeciesBiology.Size = New System.Drawing.Size(340, 105)
+        Me.dg_SpeciesBiology.Size = New System.Drawing.Size(380, 105)
         Me.dg_SpeciesBiology.TabIndex = 1
         '
         'lbl_ModelSettings
         '
         Me.lbl_ModelSettings.Location = New System.Drawing.Point(10, 155)
         Me.lbl_ModelSettings.Name = "lbl_ModelSettings"
-        Me.lbl_ModelSettings.Size = New System.Drawing.Size(340, 20)
+        Me.lbl_ModelSettings.Size = New System.Drawing.Size(380, 20)
         Me.lbl_ModelSettings.TabIndex = 2
         Me.lbl_ModelSettings.Text = "Model Settings"
         '
@@ -2311,12 +2311,12 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Me.dg_ModelSettings.CaptionVisible = False
         Me.dg_ModelSettings.Location = New System.Drawing.Point(10, 180)
         Me.dg_ModelSettings.Name = "dg_ModelSettings"
-        Me.dg_ModelSettings.Size = New System.Drawing.Size(340, 130)
+        Me.dg_ModelSettings.Size = New System.Drawing.Size(380, 130)
         Me.dg_ModelSettings.TabIndex = 3
         '
         'lbl_ModelOptions
         '
-        Me.lbl_ModelOptions.Location = New System.Drawing.Point(380, 10)
+        Me.lbl_ModelOptions.Location = New System.Drawing.Point(420, 10)
         Me.lbl_ModelOptions.Name = "lbl_ModelOptions"
         Me.lbl_ModelOptions.Size = New System.Drawing.Size(300, 20)
         Me.lbl_ModelOptions.TabIndex = 4
@@ -2324,7 +2324,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO1
         '
-        Me.lbl_MO1.Location = New System.Drawing.Point(380, 37)
+        Me.lbl_MO1.Location = New System.Drawing.Point(420, 37)
         Me.lbl_MO1.Name = "lbl_MO1"
         Me.lbl_MO1.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO1.TabIndex = 5
@@ -2333,7 +2333,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_Genetics
         '
         Me.btn_MO_Genetics.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_Genetics.Location = New System.Drawing.Point(615, 35)
+        Me.btn_MO_Genetics.Location = New System.Drawing.Point(655, 35)
         Me.btn_MO_Genetics.Name = "btn_MO_Genetics"
         Me.btn_MO_Genetics.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_Genetics.TabIndex = 6
@@ -2342,7 +2342,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO2
         '
-        Me.lbl_MO2.Location = New System.Drawing.Point(380, 67)
+        Me.lbl_MO2.Location = New System.Drawing.Point(420, 67)
         Me.lbl_MO2.Name = "lbl_MO2"
         Me.lbl_MO2.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO2.TabIndex = 7
@@ -2351,7 +2351,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_AP
         '
         Me.btn_MO_AP.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_AP.Location = New System.Drawing.Point(615, 65)
+        Me.btn_MO_AP.Location = New System.Drawing.Point(655, 65)
         Me.btn_MO_AP.Name = "btn_MO_AP"
         Me.btn_MO_AP.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_AP.TabIndex = 8
@@ -2360,7 +2360,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO3
         '
-        Me.lbl_MO3.Location = New System.Drawing.Point(380, 97)
+        Me.lbl_MO3.Location = New System.Drawing.Point(420, 97)
         Me.lbl_MO3.Name = "lbl_MO3"
         Me.lbl_MO3.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO3.TabIndex = 9
@@ -2369,7 +2369,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_Stdev
         '
         Me.btn_MO_Stdev.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_Stdev.Location = New System.Drawing.Point(615, 95)
+        Me.btn_MO_Stdev.Location = New System.Drawing.Point(655, 95)
         Me.btn_MO_Stdev.Name = "btn_MO_Stdev"
         Me.btn_MO_Stdev.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_Stdev.TabIndex = 10
@@ -2378,7 +2378,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO4
         '
-        Me.lbl_MO4.Location = New System.Drawing.Point(380, 127)
+        Me.lbl_MO4.Location = New System.Drawing.Point(420, 127)
         Me.lbl_MO4.Name = "lbl_MO4"
         Me.lbl_MO4.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO4.TabIndex = 11
@@ -2387,7 +2387,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_TPS
         '
         Me.btn_MO_TPS.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_TPS.Location = New System.Drawing.Point(615, 125)
+        Me.btn_MO_TPS.Location = New System.Drawing.Point(655, 125)
         Me.btn_MO_TPS.Name = "btn_MO_TPS"
         Me.btn_MO_TPS.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_TPS.TabIndex = 12
@@ -2396,7 +2396,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO5
         '
-        Me.lbl_MO5.Location = New System.Drawing.Point(380, 157)
+        Me.lbl_MO5.Location = New System.Drawing.Point(420, 157)
         Me.lbl_MO5.Name = "lbl_MO5"
         Me.lbl_MO5.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO5.TabIndex = 13
@@ -2405,7 +2405,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_GM
         '
         Me.btn_MO_GM.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_GM.Location = New System.Drawing.Point(615, 155)
+        Me.btn_MO_GM.Location = New System.Drawing.Point(655, 155)
         Me.btn_MO_GM.Name = "btn_MO_GM"
         Me.btn_MO_GM.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_GM.TabIndex = 14
@@ -2414,7 +2414,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO6
         '
-        Me.lbl_MO6.Location = New System.Drawing.Point(380, 187)
+        Me.lbl_MO6.Location = New System.Drawing.Point(420, 187)
         Me.lbl_MO6.Name = "lbl_MO6"
         Me.lbl_MO6.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO6.TabIndex = 15
@@ -2423,7 +2423,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_IE
         '
         Me.btn_MO_IE.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_IE.Location = New System.Drawing.Point(615, 185)
+        Me.btn_MO_IE.Location = New System.Drawing.Point(655, 185)
         Me.btn_MO_IE.Name = "btn_MO_IE"
         Me.btn_MO_IE.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_IE.TabIndex = 16
@@ -2432,7 +2432,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO7
         '
-        Me.lbl_MO7.Location = New System.Drawing.Point(380, 217)
+        Me.lbl_MO7.Location = New System.Drawing.Point(420, 217)
         Me.lbl_MO7.Name = "lbl_MO7"
         Me.lbl_MO7.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO7.TabIndex = 17
@@ -2441,7 +2441,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_Cat
         '
         Me.btn_MO_Cat.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_Cat.Location = New System.Drawing.Point(615, 215)
+        Me.btn_MO_Cat.Location = New System.Drawing.Point(655, 215)
         Me.btn_MO_Cat.Name = "btn_MO_Cat"
         Me.btn_MO_Cat.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_Cat.TabIndex = 18
@@ -2450,7 +2450,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '
         'lbl_MO8
         '
-        Me.lbl_MO8.Location = New System.Drawing.Point(380, 247)
+        Me.lbl_MO8.Location = New System.Drawing.Point(420, 247)
         Me.lbl_MO8.Name = "lbl_MO8"
         Me.lbl_MO8.Size = New System.Drawing.Size(230, 20)
         Me.lbl_MO8.TabIndex = 19
@@ -2459,7 +2459,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'btn_MO_ICE
         '
         Me.btn_MO_ICE.BackColor = System.Drawing.Color.WhiteSmoke
-        Me.btn_MO_ICE.Location = New System.Drawing.Point(615, 245)
+        Me.btn_MO_ICE.Location = New System.Drawing.Point(655, 245)
         Me.btn_MO_ICE.Name = "btn_MO_ICE"
         Me.btn_MO_ICE.Size = New System.Drawing.Size(60, 25)
         Me.btn_MO_ICE.TabIndex = 20
@@ -4067,7 +4067,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'cmbx_CreateSA
         '
         Me.cmbx_CreateSA.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbx_CreateSA.Items.AddRange(New Object() {"Percent Change", "Range of Values (Initial, Final, Increment)"})
+        Me.cmbx_CreateSA.Items.AddRange(New Object() {"Percent Change", "Range of Values"})
         Me.cmbx_CreateSA.Location = New System.Drawing.Point(10, 35)
         Me.cmbx_CreateSA.Name = "cmbx_CreateSA"
         Me.cmbx_CreateSA.Size = New System.Drawing.Size(220, 21)

@@ -62,3 +62,26 @@ Friend Module TestSupport
     End Sub
 
 End Module
+
+Friend Module DialogAnswers
+
+    ''' <summary>
+    ''' Answers the next open file dialogs, one path each, as a user types a file name and presses Open.
+    ''' </summary>
+    Friend Function AnswerFileDialogs(ByVal ParamArray str_Paths As String()) As Timer
+        Dim queue As New Queue(Of String)(str_Paths)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub(s, e)
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal AndAlso queue.Count > 0 AndAlso f.GetType().Name = "DialogForm" Then
+                                       f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = queue.Dequeue()
+                                       f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+End Module
