@@ -6,7 +6,7 @@
 ''' </summary>
 Friend Module TestSupport
 
-    Friend ReadOnly DataDirectory As String = Path.Combine(Path.GetDirectoryName(GetType(TestSupport).Assembly.Location), "data")
+    Friend ReadOnly DataDirectory As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data")
 
     ''' <summary>Points the program's folders at a new empty folder, as a first start has them.</summary>
     Friend Sub NewProgramFolders()
@@ -45,6 +45,49 @@ Friend Module TestSupport
         Return OpenForm(Of SingleSpeciesForm)()
     End Function
 
+    ''' <summary>
+    ''' Fills the studbook extraction page of a new project's form: windows 1990-01-01 to 2007-12-31,
+    ''' analysis on 2007-12-31, the given institution choice for all three.
+    ''' </summary>
+    Friend Sub FillExtraction(ByVal ssp As Form, Optional ByVal str_Inst As String = "All Institutions")
+        For Each str_Window As String In {"Fec", "Mort"}
+            Find(Of TextBox)(ssp, "tbx_" & str_Window & "StartDateMo").Text = "1"
+            Find(Of TextBox)(ssp, "tbx_" & str_Window & "StartDateDay").Text = "1"
+            Find(Of TextBox)(ssp, "tbx_" & str_Window & "StartDateYear").Text = "1990"
+            Find(Of TextBox)(ssp, "tbx_" & str_Window & "EndDateDay").Text = "31"
+            Find(Of TextBox)(ssp, "tbx_" & str_Window & "EndDateYear").Text = "2007"
+            Find(Of ComboBox)(ssp, "cmbx_" & str_Window & "Institution").Text = str_Inst
+        Next
+        Find(Of TextBox)(ssp, "tbx_FecEndDateMo").Text = "12"
+        Find(Of TextBox)(ssp, "tbx_MortEndDateMonth").Text = "12"
+        Find(Of TextBox)(ssp, "tbx_AnalysisDateMo").Text = "12"
+        Find(Of TextBox)(ssp, "tbx_AnalysisDateDay").Text = "31"
+        Find(Of TextBox)(ssp, "tbx_AnalysisDateYear").Text = "2007"
+        Find(Of ComboBox)(ssp, "cmbx_AnalysisInstitution").Text = str_Inst
+    End Sub
+
+    ''' <summary>Creates a project and extracts the test studbook into it; returns the reopened form.</summary>
+    Friend Function ExtractedProject(ByVal str_Name As String, Optional ByVal str_Inst As String = "All Institutions") As Form
+        Dim ssp As Form = CreateProject(str_Name)
+        FillExtraction(ssp, str_Inst)
+        Dim str_Files As New List(Of String) From {Path.Combine(DataDirectory, "MASTER.dbf"), Path.Combine(DataDirectory, "MOVES.dbf")}
+        If str_Inst = "Institutions Within a FED File" Then
+            For i As Integer = 1 To 3
+                str_Files.Add(Path.Combine(DataDirectory, "HILLTOP.fed"))
+            Next
+        End If
+        Using t As Timer = AnswerFileDialogs(str_Files.ToArray())
+            Find(Of Button)(ssp, "btn_Extract").PerformClick()
+        End Using
+        Application.DoEvents()
+        Return OpenForm(Of SingleSpeciesForm)()
+    End Function
+
+    ''' <summary>A setup file of the current project's current scenario.</summary>
+    Friend Function SetupFile(ByVal str_Name As String) As String
+        Return MainModule.CurrentProjectDirectory & "/Scenarios/" & MainModule.CurrentScenario & "/Setup/" & str_Name
+    End Function
+
     Friend Function OpenForm(Of T As Form)() As T
         For Each f As Form In Application.OpenForms
             If TypeOf f Is T Then Return DirectCast(f, T)
@@ -74,7 +117,7 @@ Friend Module DialogAnswers
         AddHandler t.Tick, Sub(s, e)
                                For Each f As Form In Application.OpenForms
                                    If f.Modal AndAlso queue.Count > 0 AndAlso f.GetType().Name = "DialogForm" Then
-                                       f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = queue.Dequeue()
+                                       f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = queue.Dequeue()
                                        f.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
                                        Return
                                    End If
