@@ -29,6 +29,8 @@ Public Class StartTests
         End Try
         Assert.True(Directory.Exists(str_Projects))
         Assert.True(Directory.Exists(str_Exe & "/Space and Risk Projects"))
+        Directory.Delete(str_Projects)
+        Directory.Delete(str_Exe & "/Space and Risk Projects")
         Assert.Equal(0, i_Listed)
         Assert.True(b_SetupShown)
     End Sub
