@@ -28,7 +28,9 @@ Friend Module TestSupport
 
     ''' <summary>Clicks a toolstrip button the way a user does, so the strip's ItemClicked runs.</summary>
     Friend Sub ClickTool(ByVal root As Control, ByVal str_Strip As String, ByVal str_Button As String)
-        Find(Of ToolStrip)(root, str_Strip).Items(str_Button).PerformClick()
+        ' Under mono PerformClick raises only the item's Click; a mouse click also raises ItemClicked.
+        Dim ts As ToolStrip = Find(Of ToolStrip)(root, str_Strip)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(ts.Items(str_Button))})
         Application.DoEvents()
     End Sub
 
