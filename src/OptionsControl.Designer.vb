@@ -462,7 +462,9 @@ Partial Class OptionsControl
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(GroupBar1)
-        Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        ' 9.5 pt: where Tahoma is missing (mono), the substitute at 9.75 pt is too tall for the 23-pixel
+        ' option buttons and their labels are not drawn.
+        Me.Font = New System.Drawing.Font("Tahoma", 9.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Name = "OptionsControl"
         Me.Size = New System.Drawing.Size(200, 500)
         CType(GradientPanel1, System.ComponentModel.ISupportInitialize).EndInit()

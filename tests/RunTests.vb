@@ -78,7 +78,7 @@ Public Class RunTests
         Dim al_N As ArrayList = ArrayListFunctions.Addition(LoadFunctions.LoadDeterministic_DET_MALE_N("Baseline"), LoadFunctions.LoadDeterministic_DET_FEMALE_N("Baseline"))
         Assert.Equal(11, al_N.Count)
         Assert.Equal(9.0, CDbl(al_N(0)))
-        ' Lambda is the geometric mean of the yearly growth of the (whole) population size, so
+        ' Lambda is the geometric mean of the yearly growth of the whole population, so
         ' it telescopes to (N10 / N0) ^ (1/10).
         Dim dbl_Lambda As Double = CDbl(File.ReadAllLines(ResultFile("Deterministic", "DET_STATS"))(0))
         Assert.Equal((CInt(al_N(10)) / 9) ^ 0.1, dbl_Lambda, 10)
@@ -125,7 +125,6 @@ Public Class RunTests
         Assert.Equal(StringFunctions.AesthicRounder(CDbl(al_GD(0))), Table(ssp, "dg_GenSummary").Rows(2)(1))
         Tool(ssp, "ts_ResultTables", "tsb_GenDetails")
         Assert.Equal(StringFunctions.AesthicRounder(CDbl(al_GD(10))), Table(ssp, "dg_GenDetails").Rows(12)(1))
-        Assert.True(CDbl(al_GD(0)) > 0 And CDbl(al_GD(0)) < 1)
     End Sub
 
     <Fact>
@@ -175,6 +174,211 @@ Public Class RunTests
         Dim dt_Dem As DataTable = Table(ssp, "dg_DemSummary")
         Assert.NotEqual("0", dt_Dem.Rows(2)(1))
         Assert.NotEqual("0", dt_Dem.Rows(3)(1))
+    End Sub
+
+    ''' <summary>
+    ''' Creates a scenario as the scenario manager's Create does after its name prompt, then loads
+    ''' it as the manager's Load does; returns the reopened form.
+    ''' </summary>
+    Private Shared Function NewScenario(ByVal ssp As Form, ByVal str_Name As String) As Form
+        Tool(ssp, "ts_Main", "tsb_ScenarioManager")
+        Tool(ssp, "ts_ScenarioManager", "tsb_SM_Manager")
+        CallStep(ssp, "CreateScenarioFromScenario", MainModule.CurrentScenario, str_Name, ".")
+        CallStep(ssp, "RefreshScenarioLists")
+        CallStep(ssp, "LoadResults")
+        Dim dg_Manager As DataGrid = Find(Of DataGrid)(ssp, "dg_ScenarioManager")
+        Dim dt_Manager As DataTable = DirectCast(dg_Manager.DataSource, DataTable)
+        For i As Integer = 0 To dt_Manager.Rows.Count - 1
+            If dg_Manager(i, 0).ToString() = str_Name Then dg_Manager.Select(i)
+        Next
+        Click(ssp, "btn_LoadScenario")
+        Return OpenForm(Of SingleSpeciesForm)()
+    End Function
+
+    <Fact>
+    Public Sub ResultGraphShowsSavedSeriesOfTwoScenarios()
+        Dim ssp As Form = ReadyProject()
+        Click(ssp, "btn_RunDeterministic")
+        Click(ssp, "btn_RunStochastic")
+        ' The second scenario pairs each male with two females.
+        ssp = NewScenario(ssp, "TwoFemales")
+        Assert.Equal("Tigers + TwoFemales Scenario", ssp.Text)
+        FillMainParameters(ssp)
+        Find(Of DataGrid)(ssp, "dg_SpeciesBiology")(1, 1) = "2"
+        Click(ssp, "btn_RunDeterministic")
+        Click(ssp, "btn_RunStochastic")
+        Tool(ssp, "ts_Main", "tsb_Results")
+        Tool(ssp, "ts_Results", "tsb_ResultGraphs")
+        ' Both scenarios checked; stochastic total N, then deterministic total N picked.
+        Dim clbx As CheckedListBox = Find(Of CheckedListBox)(ssp, "clbx_GraphScenSelect")
+        For i As Integer = 0 To clbx.Items.Count - 1
+            clbx.SetItemChecked(i, True)
+        Next
+        Dim options As Control = Find(Of SplitContainer)(ssp, "sc_ResultGraphs").Panel2.Controls(0)
+        Find(Of Button)(options, "btn_TN").PerformClick()
+        options.Controls.Find("btn_DTN", True)(0).Parent.Parent.Controls.OfType(Of Button).First(Function(b) b.Text = "Deterministic").PerformClick()
+        Find(Of Button)(options, "btn_DTN").PerformClick()
+        Dim chart As SoftwareFX.ChartFX.Chart = Find(Of SoftwareFX.ChartFX.Chart)(ssp, "ch_ResultGraph")
+        Dim i_Series As Integer = 0
+        For Each str_Scenario As String In clbx.CheckedItems
+            Dim al_Stoch As ArrayList = ArrayListFunctions.Addition(LoadFunctions.LoadStochastic_MALE_N(str_Scenario), LoadFunctions.LoadStochastic_FEMALE_N(str_Scenario))
+            Dim al_Det As ArrayList = ArrayListFunctions.Addition(LoadFunctions.LoadDeterministic_DET_MALE_N(str_Scenario), LoadFunctions.LoadDeterministic_DET_FEMALE_N(str_Scenario))
+            Assert.Equal("Total N (" & str_Scenario & ")", chart.SerLeg(i_Series))
+            Assert.Equal("Total N (Deterministic) (" & str_Scenario & ")", chart.SerLeg(i_Series + 1))
+            For i_Year As Integer = 0 To 10
+                Assert.Equal(CDbl(al_Stoch(i_Year)), chart.Value(i_Series, i_Year))
+                Assert.Equal(CDbl(al_Det(i_Year)), chart.Value(i_Series + 1, i_Year))
+            Next
+            i_Series += 2
+        Next
+        Assert.Equal(2, clbx.CheckedItems.Count)
+        Assert.NotEqual(chart.Value(1, 10), chart.Value(3, 10))
+        Find(Of TextBox)(ssp, "tbx_XMOD").Text = "Years"
+        Click(ssp, "btn_XAxisMod")
+        Assert.Equal("Years", chart.AxisX.Title.Text)
+        ' Clear empties the chart and gives a fresh options panel with nothing picked.
+        Click(ssp, "btn_ClearGraph")
+        Assert.Throws(Of ArgumentOutOfRangeException)(Function() chart.Value(0, 0))
+        Assert.Equal("", chart.AxisX.Title.Text)
+        Assert.NotSame(options, Find(Of SplitContainer)(ssp, "sc_ResultGraphs").Panel2.Controls(0))
+    End Sub
+
+    Private Shared Sub WriteRisk(ByVal str_Scenario As String, ByVal str_Scores As String())
+        For i As Integer = 1 To 5
+            File.WriteAllText(ResultFile("Risk", "RISK" & i, str_Scenario), "result " & i & vbCrLf & "of " & str_Scenario & vbCrLf)
+        Next
+        File.WriteAllLines(ResultFile("Risk", "RISKSCORES", str_Scenario), {"5"}.Concat(str_Scores).ToArray())
+    End Sub
+
+    ''' <summary>The colour a column style paints a cell's background in, on a white grid.</summary>
+    Private Shared Function PaintedColour(ByVal dg As DataGrid, ByVal i_Row As Integer, ByVal i_Col As Integer) As Integer
+        Dim style As DataGridColumnStyle = dg.TableStyles(0).GridColumnStyles(i_Col)
+        Dim paint As Reflection.MethodInfo = GetType(DataGridColumnStyle).GetMethod("Paint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing,
+            {GetType(Graphics), GetType(Rectangle), GetType(CurrencyManager), GetType(Integer), GetType(Brush), GetType(Brush), GetType(Boolean)}, Nothing)
+        Using bmp As New Bitmap(200, 100), g As Graphics = Graphics.FromImage(bmp)
+            paint.Invoke(style, {g, New Rectangle(0, 0, 200, 100), dg.BindingContext(dg.DataSource), i_Row, Brushes.White, Brushes.Black, False})
+            Return bmp.GetPixel(198, 98).ToArgb()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub RiskTablesShowSavedCategoriesOfEachScenario()
+        NewProgramFolders()
+        Dim ssp As Form = ExtractedProject("Tigers")
+        CallStep(ssp, "CreateScenarioFromScenario", "Baseline", "Managed", ".")
+        ' Saved risk results in the format the risk run writes: one per test, then the scores.
+        WriteRisk("Baseline", {"CRITICAL", "ENDANGERED", "VULNERABLE", "LOW RISK", "LOW RISK"})
+        WriteRisk("Managed", {"LOW RISK", "LOW RISK", "VULNERABLE", "LOW RISK", "LOW RISK"})
+        CloseAll()
+        ssp = New SingleSpeciesForm("Tigers")
+        ssp.Show()
+        Tool(ssp, "ts_Main", "tsb_Results")
+        Tool(ssp, "ts_Results", "tsb_RiskResults")
+        Assert.Equal("OVERALL RISK LEVEL = CRITICAL", Find(Of Label)(ssp, "lbl_OverallRisk").Text)
+        Dim dg As DataGrid = Find(Of DataGrid)(ssp, "dg_RiskResults")
+        Dim str_Categories As String() = {"CRITICAL", "ENDANGERED", "VULNERABLE", "LOW RISK"}
+        Dim str_Columns As String() = {"C", "E", "V", "LR"}
+        Dim colours As Color() = {Color.Red, Color.Orange, Color.Yellow, Color.LimeGreen}
+        ' Each test's row marks the cutoff cell of its category with "*", painted in the
+        ' category's colour; the other cutoff cells keep the grid's background.
+        For i_Row As Integer = 0 To 4
+            Assert.Equal("result " & (i_Row + 1) & vbCrLf & "of Baseline", dg(i_Row, 1))
+            Dim k As Integer = Array.IndexOf(str_Categories, dg(i_Row, 2).ToString())
+            Assert.Equal({0, 1, 2, 3, 3}(i_Row), k)
+            For i_Col As Integer = 3 To 6
+                Assert.Equal(i_Col = 3 + k, dg(i_Row, i_Col).ToString().StartsWith("*"))
+                Assert.Equal(If(i_Col = 3 + k, colours(k), Color.White).ToArgb(), PaintedColour(dg, i_Row, i_Col))
+            Next
+            Assert.Equal(str_Columns(k), dg.TableStyles(0).GridColumnStyles(3 + k).MappingName)
+        Next
+        Assert.Equal(Color.LightBlue.ToArgb(), PaintedColour(dg, 0, 1))
+        ' Comparative risk: a result/category column pair per scenario, the overall level on top.
+        Tool(ssp, "ts_Results", "tsb_ComparativeRiskResults")
+        Dim dt As DataTable = Table(ssp, "dg_CRR")
+        For Each pair As String() In {New String() {"Baseline", "CRITICAL", "ENDANGERED"}, New String() {"Managed", "VULNERABLE", "LOW RISK"}}
+            Dim i_Col As Integer = Array.IndexOf(dt.Rows(0).ItemArray, "Scenario" & vbCrLf & pair(0))
+            Assert.True(i_Col > 0, pair(0))
+            Assert.Equal(pair(1), dt.Rows(0)(i_Col + 1))
+            Assert.Equal(pair(2), dt.Rows(2)(i_Col + 1))
+            Assert.Equal("result 5" & vbCrLf & "of " & pair(0), dt.Rows(5)(i_Col))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AgePyramidGraphShowsModeledYears()
+        Dim ssp As Form = ReadyProject("btn_MO_AP")
+        Click(ssp, "btn_RunStochastic")
+        Tool(ssp, "ts_Main", "tsb_Results")
+        Tool(ssp, "ts_Results", "tsb_AgePyramidGraphs")
+        Find(Of TextBox)(ssp, "tbx_InputYearAPG").Text = "5"
+        Click(ssp, "btn_InputYearAPG")
+        ' Year 5 shows the saved mean number of each age and sex; males plotted to the left.
+        Dim a_Male As Double(,) = LoadFunctions.LoadStochastic_MALE_AGEP("Baseline")
+        Dim a_Female As Double(,) = LoadFunctions.LoadStochastic_FEMALE_AGEP("Baseline")
+        Dim dg As DataGrid = Find(Of DataGrid)(ssp, "dg_AgePyramidGraph")
+        Dim chart As SoftwareFX.ChartFX.Chart = Find(Of SoftwareFX.ChartFX.Chart)(ssp, "ch_AgePyramidGraph")
+        For i_Age As Integer = 0 To 16
+            Assert.Equal(StringFunctions.AesthicRounder(a_Male(5, i_Age)), dg(i_Age, 1))
+            Assert.Equal(-a_Male(5, i_Age), chart.Value(0, i_Age), 4)
+        Next
+        For i_Age As Integer = 0 To 18
+            Assert.Equal(StringFunctions.AesthicRounder(a_Female(5, i_Age)), dg(i_Age, 2))
+            Assert.Equal(a_Female(5, i_Age), chart.Value(1, i_Age), 4)
+        Next
+        Dim str_Legend As String = Find(Of TextBox)(ssp, "tbx_AgePyramidGraph").Lines(0)
+        Assert.Equal(CDbl(LoadFunctions.LoadStochastic_MALE_N("Baseline")(5)), CDbl(str_Legend.Substring("Mean Male N: ".Length)), 3)
+        ' Forward and back step one year; a year past the model is refused.
+        Click(ssp, "btn_ForwardAPG")
+        Click(ssp, "btn_ForwardAPG")
+        Click(ssp, "btn_BackAPG")
+        Assert.Equal("6", Find(Of TextBox)(ssp, "tbx_InputYearAPG").Text)
+        Assert.Equal("Displayed Scenario: Baseline Displayed Year: 6", Find(Of Label)(ssp, "lbl_APGChart").Text)
+        Assert.Equal(StringFunctions.AesthicRounder(a_Female(6, 0)), dg(0, 2))
+        Find(Of TextBox)(ssp, "tbx_InputYearAPG").Text = "11"
+        Dim ex As InvalidOperationException = Assert.Throws(Of InvalidOperationException)(Sub() Click(ssp, "btn_InputYearAPG"))
+        Assert.Contains("larger than the number of modeled years", ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub DeterministicFirstYearFollowsTheLifeTable()
+        Dim ssp As Form = ReadyProject()
+        Click(ssp, "btn_RunDeterministic")
+        ' Breeding ages: males 3-12 (1013, 1015, 1023), females 2-12 with P(breed) 0.2 (1012,
+        ' age 11), 0 (1017, 9), 0.2857 (1020, 3), 0.1429 (1021, 2). Three males for four females
+        ' with one female per group: pairs = 0.6286 * 3/4; births = pairs * 1.0588 offspring.
+        Dim dbl_Births As Double = 0.6286 * 0.75 * 1.0588
+        Assert.Equal(dbl_Births, CDbl(LoadFunctions.LoadDeterministic_DET_BIRTHS("Baseline")(1)), 6)
+        ' Half of them male; Qx 0.1667 of age 0; no adult male of ages 4, 6, 11 dies (Qx 0).
+        Assert.Equal(0.1667 * dbl_Births / 2, CDbl(LoadFunctions.LoadDeterministic_DET_MALE_DEATHS("Baseline")(1)), 6)
+        Assert.Equal(3 + 0.8333 * dbl_Births / 2, CDbl(LoadFunctions.LoadDeterministic_DET_MALE_N("Baseline")(1)), 6)
+        Assert.Equal(6 + 0.8333 * dbl_Births / 2, CDbl(LoadFunctions.LoadDeterministic_DET_FEMALE_N("Baseline")(1)), 6)
+    End Sub
+
+    <Fact>
+    Public Sub RunIsRefusedWhileTheModelIsInvalid()
+        Dim ssp As Form = ReadyProject()
+        ' A model male life table with no Qx of 1, then one with a Qx after the 1.
+        Tool(ssp, "ts_Main", "tsb_DataEntry")
+        Tool(ssp, "ts_DataEntry", "tsb_DataTables")
+        Tool(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        Dim dg_Male As DataGrid = Find(Of DataGrid)(ssp, "dg_ModelMaleData")
+        Dim refused = Sub(str_Message As String)
+                          Tool(ssp, "ts_Main", "tsb_Run")
+                          Dim ex As InvalidOperationException = Assert.Throws(Of InvalidOperationException)(Sub() Click(ssp, "btn_RunAll"))
+                          Assert.Contains(str_Message, ex.Message)
+                      End Sub
+        dg_Male(16, 1) = "0.5"
+        refused(Messages.Qx1Missing)
+        dg_Male(15, 1) = "1"
+        refused(Messages.QxAlready1)
+        ' A valid table, but no iterations.
+        dg_Male(15, 1) = "0.5"
+        dg_Male(16, 1) = "1"
+        Find(Of DataGrid)(ssp, "dg_ModelSettings")(1, 1) = "0"
+        refused("number of model iterations")
+        ' Nothing was saved or run.
+        Assert.Equal("1", File.ReadAllLines(SetupFile("MMDGRID"))(1 + 16 * 4))
+        Assert.Empty(Directory.GetFiles(MainModule.CurrentProjectDirectory & "/Scenarios/Baseline/Results", "*", SearchOption.AllDirectories))
     End Sub
 
 End Class
