@@ -286,6 +286,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Dim dt_Included As DataTable = CType(dg_Included.DataSource, DataTable)
         Dim dt_Excluded As DataTable = CType(dg_Excluded.DataSource, DataTable)
         '*** copy selected rows in included table to bottom of excluded table ***
+        ' Mono's DataGrid fails on a first row added to the empty table it shows, so rows are
+        ' added with the grid unbound.
+        dg_Excluded.DataSource = Nothing
         Dim numRows As Integer = dt_Included.Rows.Count - 1
         Dim i As Integer
         Dim str_ID As String
@@ -329,6 +332,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 End Select
             End If
         Next
+
+        dg_Excluded.DataSource = dt_Excluded
 
         '*** to preserve indicies in the loop, delete from bottom up ***
         For i = dt_Included.Rows.Count - 1 To 0 Step -1
@@ -379,6 +384,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Next
 
         '*** copy selected rows in excluded table to bottom of included table ***
+        dg_Included.DataSource = Nothing
         numRows = dt_Excluded.Rows.Count - 1
         Dim str_ID As String
         Dim str_Inst As String
@@ -415,6 +421,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 End Select
             End If
         Next
+
+        dg_Included.DataSource = dt_Included
 
         '*** to preserve indicies in the loop, delete from bottom up ***
         For i = dt_Excluded.Rows.Count - 1 To 0 Step -1

@@ -802,7 +802,11 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         dr_ImportExport.Item(6) = 0
         dr_ImportExport.Item(7) = 0
 
+        ' Mono's DataGrid fails on a first row added to the empty table it shows, so the row is
+        ' added with the grid unbound.
+        dg_ImportExport.DataSource = Nothing
         dt_ImportExport.Rows.Add(dr_ImportExport)
+        dg_ImportExport.DataSource = dt_ImportExport
 
     End Sub
 
@@ -891,7 +895,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         dr_Catastrophes.Item(7) = ""
         dr_Catastrophes.Item(8) = 0
 
+        dg_Catastrophes.DataSource = Nothing
         dt_Catastrophes.Rows.Add(dr_Catastrophes)
+        dg_Catastrophes.DataSource = dt_Catastrophes
 
     End Sub
 
@@ -1021,7 +1027,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         dr_Inbreeding.Item(7) = ""
         dr_Inbreeding.Item(8) = 0
 
+        dg_Inbreeding.DataSource = Nothing
         dt_Inbreeding.Rows.Add(dr_Inbreeding)
+        dg_Inbreeding.DataSource = dt_Inbreeding
 
     End Sub
 
