@@ -37,11 +37,12 @@ Public Class DataEntryTests
 
     ''' <summary>
     ''' Types into a grid cell as a user does: the cell is made current, which puts the column's edit
-    ''' box over it with its text selected, and the box gets one character message a key.
+    ''' box over it, its text is selected, and the box gets one character message a key.
     ''' </summary>
     Private Shared Sub TypeCell(ByVal dg As DataGrid, ByVal i_Row As Integer, ByVal i_Col As Integer, ByVal str_Text As String)
         dg.CurrentCell = New DataGridCell(i_Row, i_Col)
         Dim tbx As TextBox = DirectCast(dg.TableStyles(0).GridColumnStyles(i_Col), DataGridTextBoxColumn).TextBox
+        tbx.SelectAll()
         Dim wndProc As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each ch As Char In str_Text
             wndProc.Invoke(tbx, {Message.Create(tbx.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)})  ' WM_CHAR
@@ -246,6 +247,93 @@ Public Class DataEntryTests
         Assert.Equal("0.05", Lines("MMDGRID")(1 + 5 * 4))
         ssp = Reopen(ssp, "Tigers")
         Assert.Equal("0.05", Find(Of DataGrid)(ssp, "dg_ModelMaleData")(5, 1).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub FileSaveWritesSetupFilesAndHelpOpensAboutAndManual()
+        NewProgramFolders()
+        Dim ssp As Form = ExtractedProject("Tigers")
+        Dim ms_Main As MenuStrip = Find(Of MenuStrip)(ssp, "ms_Main")
+        Dim MenuItem = Function(str_Menu As String, str_Item As String) DirectCast(ms_Main.Items(str_Menu), ToolStripMenuItem).DropDownItems(str_Item)
+        Dim str_Files As String() = {"OPTIONS", "TPSOPTIONS", "MODGRID", "INCGRID", "EXCGRID", "IEGRID", "CATGRID", "ARMI", "MKSCORE"}
+        For Each str_File As String In str_Files
+            File.Delete(SetupFile(str_File))
+        Next
+        ' the silent message mode answers Yes to "save the project?"
+        MenuItem("tsmi_File", "tsmi_FileSave").PerformClick()
+        Assert.All(str_Files, Sub(str_File) Assert.True(File.Exists(SetupFile(str_File)), str_File))
+        ' Help > About: the modal About window is read and closed from a timer once it shows.
+        Dim str_About As String = Nothing
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub(sender, e)
+                                   Dim about As Form = Application.OpenForms.OfType(Of AboutForm)().FirstOrDefault()
+                                   If about Is Nothing Then Return
+                                   str_About = Find(Of RichTextBox)(about, "rtbx_Main").Text
+                                   about.Close()
+                               End Sub
+            t.Start()
+            MenuItem("tsmi_Help", "tsmi_HelpAbout").PerformClick()
+        End Using
+        Assert.StartsWith("ZooRisk 3.80, Release Date: January 31, 2008", str_About)
+        ' Help > Manual: the manual the build puts beside the program, where the program looks for it
+        MainModule.ApplicationDirectory = Path.GetDirectoryName(New Uri(GetType(MainModule).Assembly.CodeBase).LocalPath)
+        Dim str_Manual As String = File.ReadAllText(Path.Combine(MainModule.ApplicationDirectory, "ZooRisk_Manual_3_80.pdf"))
+        Assert.StartsWith("%PDF-1.4", str_Manual)
+        Assert.Contains("(Imports and Exports)", str_Manual)
+        ' Mono starts no viewer for a document: it tries to run the file itself and refuses it as
+        ' not executable (error 5). Missing, it would say so (error 2).
+        Dim ex As Exception = Record.Exception(Sub() MenuItem("tsmi_Help", "tsmi_HelpManual").PerformClick())
+        If ex IsNot Nothing Then Assert.NotEqual(2, Assert.IsType(Of ComponentModel.Win32Exception)(ex).NativeErrorCode)
+    End Sub
+
+    ''' <summary>Clicks a button that must be refused with the given message.</summary>
+    Private Shared Sub Refused(ByVal ssp As Form, ByVal str_Button As String, ByVal str_Message As String)
+        Dim ex As InvalidOperationException = Assert.Throws(Of InvalidOperationException)(Sub() Find(Of Button)(ssp, str_Button).PerformClick())
+        Assert.EndsWith(str_Message, ex.Message)
+    End Sub
+
+    <Fact>
+    Public Sub RunRefusesLifeTablesAndParametersThatBreakTheRules()
+        NewProgramFolders()
+        Dim ssp As Form = ExtractedProject("Tigers")
+        Click(ssp, "ts_DataEntry", "tsb_DataTables")
+        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        Dim dg_Male As DataGrid = Find(Of DataGrid)(ssp, "dg_ModelMaleData")
+        Click(ssp, "ts_Main", "tsb_Run")
+        ' the male table: a Qx above 1, a second Qx of 1 before the last, no Qx of 1 at all
+        TypeCell(dg_Male, 5, 1, "1.5")
+        Refused(ssp, "btn_RunDeterministic", Messages.BetweenZeroAndOne("Qx"))
+        TypeCell(dg_Male, 5, 1, "1")
+        Refused(ssp, "btn_RunDeterministic", Messages.QxAlready1)
+        TypeCell(dg_Male, 5, 1, "0")
+        TypeCell(dg_Male, 16, 1, "0.5")
+        Refused(ssp, "btn_RunDeterministic", Messages.Qx1Missing)
+        TypeCell(dg_Male, 16, 1, "1")
+        ' the extraction leaves the breeding group and model settings to the user
+        Refused(ssp, "btn_RunDeterministic", Messages.ValidField("number of females per breeding group"))
+        TypeCell(Find(Of DataGrid)(ssp, "dg_SpeciesBiology"), 1, 1, "1")
+        TypeCell(Find(Of DataGrid)(ssp, "dg_SpeciesBiology"), 2, 1, "1")
+        Refused(ssp, "btn_RunDeterministic", Messages.ValidField("number of model years"))
+        Assert.Empty(Directory.GetFiles(MainModule.CurrentProjectDirectory & "/Scenarios/Baseline/Results/Deterministic"))
+    End Sub
+
+    <Fact>
+    Public Sub AgeClassAndOffspringCountsThatAreNotNumbersOrShrinkTheTableAreRefused()
+        NewProgramFolders()
+        Dim ssp As Form = ExtractedProject("Tigers")
+        Click(ssp, "ts_DataEntry", "tsb_DataTables")
+        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        Find(Of TextBox)(ssp, "tbx_MaleAC").Text = "12"
+        Refused(ssp, "btn_AdjustMaleAC", Messages.AgeClassDecrease)
+        Find(Of TextBox)(ssp, "tbx_MaleAC").Text = "twenty"
+        Refused(ssp, "btn_AdjustMaleAC", Messages.ValidField("total number of age classes"))
+        Click(ssp, "ts_DataTables", "tsb_Offspring")
+        Find(Of TextBox)(ssp, "tbx_OffspringEntries").Text = ""
+        Refused(ssp, "btn_OffspringTableCreate", Messages.ValidField("max number of offspring"))
+        Find(Of TextBox)(ssp, "tbx_OffspringEntries").Text = "two"
+        Refused(ssp, "btn_OffspringEntriesAdd", Messages.ValidField("number of offspring rows"))
+        Assert.Equal("17", Lines("MMDGRID")(0))
+        Assert.Equal("2", Lines("MODGRID")(0))
     End Sub
 
 End Class
