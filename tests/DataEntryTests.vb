@@ -164,7 +164,7 @@ Public Class DataEntryTests
         Dim dg_AgePyramid As DataGrid = Find(Of DataGrid)(ssp, "dg_AgePyramid")
         Dim str_Males As String = String.Join(" ", Enumerable.Range(0, 19).Select(Function(i) dg_AgePyramid(i, 1).ToString()))
         Dim str_Females As String = String.Join(" ", Enumerable.Range(0, 19).Select(Function(i) dg_AgePyramid(i, 2).ToString()))
-        Assert.Equal("0 0 0 0 1 0 1 0 0 0 0 1 0 0 0 0 0  ", str_Males)
+        Assert.Equal("0 0 0 0 1 0 1 0 0 0 0 1 0 0 0 0 0  ", str_Males)   ' 17 and 18: past the oldest male class
         Assert.Equal("0 0 1 1 0 0 0 0 0 1 0 1 0 0 1 0 1 0 0", str_Females)
         Assert.Equal("Total Population Size (N): 9" & vbCrLf & "Male N: 3" & vbCrLf & "Female N: 6", Find(Of TextBox)(ssp, "tbx_AgePyramid").Text)
         ' Birth sex ratio 1990-2007: 8 males, 8 females, 2 of unknown sex.
@@ -292,6 +292,13 @@ Public Class DataEntryTests
         Assert.EndsWith(str_Message, ex.Message)
     End Sub
 
+    ''' <summary>Goes to the Run page, has the deterministic run refused, and comes back to data entry.</summary>
+    Private Shared Sub RunRefused(ByVal ssp As Form, ByVal str_Message As String)
+        Click(ssp, "ts_Main", "tsb_Run")
+        Refused(ssp, "btn_RunDeterministic", str_Message)
+        Click(ssp, "ts_Main", "tsb_DataEntry")
+    End Sub
+
     <Fact>
     Public Sub RunRefusesLifeTablesAndParametersThatBreakTheRules()
         NewProgramFolders()
@@ -299,21 +306,21 @@ Public Class DataEntryTests
         Click(ssp, "ts_DataEntry", "tsb_DataTables")
         Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Dim dg_Male As DataGrid = Find(Of DataGrid)(ssp, "dg_ModelMaleData")
-        Click(ssp, "ts_Main", "tsb_Run")
         ' the male table: a Qx above 1, a second Qx of 1 before the last, no Qx of 1 at all
         TypeCell(dg_Male, 5, 1, "1.5")
-        Refused(ssp, "btn_RunDeterministic", Messages.BetweenZeroAndOne("Qx"))
+        RunRefused(ssp, Messages.BetweenZeroAndOne("Qx"))
         TypeCell(dg_Male, 5, 1, "1")
-        Refused(ssp, "btn_RunDeterministic", Messages.QxAlready1)
+        RunRefused(ssp, Messages.QxAlready1)
         TypeCell(dg_Male, 5, 1, "0")
         TypeCell(dg_Male, 16, 1, "0.5")
-        Refused(ssp, "btn_RunDeterministic", Messages.Qx1Missing)
+        RunRefused(ssp, Messages.Qx1Missing)
         TypeCell(dg_Male, 16, 1, "1")
         ' the extraction leaves the breeding group and model settings to the user
-        Refused(ssp, "btn_RunDeterministic", Messages.ValidField("number of females per breeding group"))
+        RunRefused(ssp, Messages.ValidField("number of females per breeding group"))
+        Click(ssp, "ts_DataEntry", "tsb_ModelParameters")
         TypeCell(Find(Of DataGrid)(ssp, "dg_SpeciesBiology"), 1, 1, "1")
         TypeCell(Find(Of DataGrid)(ssp, "dg_SpeciesBiology"), 2, 1, "1")
-        Refused(ssp, "btn_RunDeterministic", Messages.ValidField("number of model years"))
+        RunRefused(ssp, Messages.ValidField("number of model years"))
         Assert.Empty(Directory.GetFiles(MainModule.CurrentProjectDirectory & "/Scenarios/Baseline/Results/Deterministic"))
     End Sub
 
