@@ -6,18 +6,6 @@ Public Class DataEntryTests
         CloseAll()
     End Sub
 
-    ''' <summary>
-    ''' Clicks a toolstrip button as the mouse does: under mono PerformClick raises only the item's
-    ''' Click, while a mouse click raises the strip's ItemClicked first.
-    ''' </summary>
-    Private Shared Sub Click(ByVal root As Control, ByVal str_Strip As String, ByVal str_Button As String)
-        Dim ts As ToolStrip = Find(Of ToolStrip)(root, str_Strip)
-        Dim item As ToolStripItem = ts.Items(str_Button)
-        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(item)})
-        item.PerformClick()
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function NotesFile(ByVal str_Page As String) As String
         Return MainModule.CurrentProjectDirectory & "/Scenarios/" & MainModule.CurrentScenario & "/Notes/" & str_Page
     End Function
@@ -64,7 +52,7 @@ Public Class DataEntryTests
         Application.DoEvents()
         Dim sf As SetupForm = OpenForm(Of SetupForm)()
         Find(Of Button)(sf, "btn_Continue").PerformClick()
-        Click(sf, "ts_Setup", "tsb_SSPLoad")
+        ClickTool(sf, "ts_Setup", "tsb_SSPLoad")
         Find(Of ListView)(sf, "lvw_SSPLoad").Items.Cast(Of ListViewItem)().First(Function(i) i.Text = str_Name).Selected = True
         Find(Of Button)(sf, "btn_SSPLoad").PerformClick()
         Application.DoEvents()
@@ -75,15 +63,15 @@ Public Class DataEntryTests
     Public Sub PageNotesAreSavedClearedOnLeavingAndReadBackOnReturning()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        Click(ssp, "ts_DataEntry", "tsb_DataTables")
-        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_DataEntry", "tsb_DataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Dim tbx_Notes As TextBox = Find(Of TextBox)(ssp, "tbx_Notes")
         tbx_Notes.Text = "Qx of old males checked"
         Find(Of Button)(ssp, "btn_SaveNotes").PerformClick()
         Assert.Equal("Qx of old males checked", File.ReadAllText(NotesFile("MALE_NOTES")).Trim())
-        Click(ssp, "ts_DataTables", "tsb_Offspring")
+        ClickTool(ssp, "ts_DataTables", "tsb_Offspring")
         Assert.Equal("", tbx_Notes.Text)
-        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Assert.Equal("Qx of old males checked", tbx_Notes.Text)
         tbx_Notes.Text = ""
         Find(Of Button)(ssp, "btn_SaveNotes").PerformClick()
@@ -94,7 +82,7 @@ Public Class DataEntryTests
     Public Sub LivingPopulationMovesAgesAndSexesReachAtRiskListsAndSavedGrids()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        Click(ssp, "ts_LivingPopulation", "tsb_IdsWithKnownAges")
+        ClickTool(ssp, "ts_LivingPopulation", "tsb_IdsWithKnownAges")
         ' 1015, second of the males, out to Excluded and back
         Find(Of DataGrid)(ssp, "dg_Included").Select(1)
         Find(Of Button)(ssp, "btn_CopyToExcluded").PerformClick()
@@ -108,19 +96,19 @@ Public Class DataEntryTests
         Assert.Null(GridRow("EXCGRID", 9, "1015"))
         Assert.Equal("YES", GridRow("INCGRID", 9, "1015")(1))
         ' 1018, in zoos for 8 years, given 3 more; 1022 given a sex at random
-        Click(ssp, "ts_LivingPopulation", "tsb_IdsWithUnknownAges")
+        ClickTool(ssp, "ts_LivingPopulation", "tsb_IdsWithUnknownAges")
         Find(Of TextBox)(ssp, "tbx_Years").Text = "3"
         Find(Of Button)(ssp, "btn_ApplyYears").PerformClick()
-        Click(ssp, "ts_LivingPopulation", "tsb_IdsWithUnknownSex")
+        ClickTool(ssp, "ts_LivingPopulation", "tsb_IdsWithUnknownSex")
         Find(Of Button)(ssp, "btn_RandomSex").PerformClick()
-        Click(ssp, "ts_Main", "tsb_Save")
+        ClickTool(ssp, "ts_Main", "tsb_Save")
         Assert.Equal("11", GridRow("UAGEGRID", 9, "1018")(5))
         Assert.Equal("11", GridRow("EXCGRID", 9, "1018")(5))
         Dim str_Sex As String = GridRow("USEXGRID", 8, "1022")(1)
         Assert.Contains(str_Sex, {"Male", "Female"})
         Assert.Equal(str_Sex, GridRow("EXCGRID", 9, "1022")(2))
         ' Both can now join the living population.
-        Click(ssp, "ts_LivingPopulation", "tsb_IdsWithKnownAges")
+        ClickTool(ssp, "ts_LivingPopulation", "tsb_IdsWithKnownAges")
         Dim dg_Excluded As DataGrid = Find(Of DataGrid)(ssp, "dg_Excluded")
         dg_Excluded.Select(0)
         dg_Excluded.Select(1)
@@ -132,7 +120,7 @@ Public Class DataEntryTests
         Find(Of DataGrid)(ssp, "dg_Included").Select(0)
         Find(Of Button)(ssp, "btn_CopyToExcluded").PerformClick()
         PickCell(Find(Of DataGrid)(ssp, "dg_Excluded"), 0, 1, "cmbx_Excluded", "Released")
-        Click(ssp, "ts_Main", "tsb_Save")
+        ClickTool(ssp, "ts_Main", "tsb_Save")
         Assert.Equal("Released", GridRow("EXCGRID", 9, "1013")(1))
     End Sub
 
@@ -140,9 +128,9 @@ Public Class DataEntryTests
     Public Sub DataTablesCopyAddCreateAndShowStudbookPyramidAndSexRatio()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        Click(ssp, "ts_DataEntry", "tsb_DataTables")
+        ClickTool(ssp, "ts_DataEntry", "tsb_DataTables")
         ' Males: four age classes added (17 to 20, the last with Qx 1), then the actual table copied back.
-        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Find(Of TextBox)(ssp, "tbx_MaleAC").Text = "20"
         Find(Of Button)(ssp, "btn_AdjustMaleAC").PerformClick()
         Dim mmd As String() = Lines("MMDGRID")
@@ -152,7 +140,7 @@ Public Class DataEntryTests
         Find(Of Button)(ssp, "btn_CopyActualMaleData").PerformClick()
         Assert.Equal(Lines("AMDGRID"), Lines("MMDGRID"))
         ' Offspring: a model table for up to 3 offspring, then 2 more entries.
-        Click(ssp, "ts_DataTables", "tsb_Offspring")
+        ClickTool(ssp, "ts_DataTables", "tsb_Offspring")
         Find(Of TextBox)(ssp, "tbx_OffspringEntries").Text = "3"
         Find(Of Button)(ssp, "btn_OffspringTableCreate").PerformClick()
         Assert.Equal({"3", "1", "0", "2", "0", "3", "0"}, Lines("MODGRID"))
@@ -160,7 +148,7 @@ Public Class DataEntryTests
         Find(Of Button)(ssp, "btn_OffspringEntriesAdd").PerformClick()
         Assert.Equal({"5", "4", "0", "5", "0"}, Lines("MODGRID").Take(1).Concat(Lines("MODGRID").Skip(7)))
         ' Age pyramid of the nine living animals: males 11, 6, 4; females 16, 14, 11, 9, 3, 2.
-        Click(ssp, "ts_DataTables", "tsb_AgePyramid")
+        ClickTool(ssp, "ts_DataTables", "tsb_AgePyramid")
         Dim dg_AgePyramid As DataGrid = Find(Of DataGrid)(ssp, "dg_AgePyramid")
         Dim str_Males As String = String.Join(" ", Enumerable.Range(0, 19).Select(Function(i) dg_AgePyramid(i, 1).ToString()))
         Dim str_Females As String = String.Join(" ", Enumerable.Range(0, 19).Select(Function(i) dg_AgePyramid(i, 2).ToString()))
@@ -168,7 +156,7 @@ Public Class DataEntryTests
         Assert.Equal("0 0 1 1 0 0 0 0 0 1 0 1 0 0 1 0 1 0 0", str_Females)
         Assert.Equal("Total Population Size (N): 9" & vbCrLf & "Male N: 3" & vbCrLf & "Female N: 6", Find(Of TextBox)(ssp, "tbx_AgePyramid").Text)
         ' Birth sex ratio 1990-2007: 8 males, 8 females, 2 of unknown sex.
-        Click(ssp, "ts_DataTables", "tsb_BirthSexRatio")
+        ClickTool(ssp, "ts_DataTables", "tsb_BirthSexRatio")
         Dim dg_BSR As DataGrid = Find(Of DataGrid)(ssp, "dg_ActualBSR")
         Assert.Equal({"Total", "8", "8", "2", "18"}, Enumerable.Range(0, 5).Select(Function(c) dg_BSR(18, c).ToString()))
         Assert.Contains("Total Male Births: 8", Find(Of TextBox)(ssp, "tbx_ActualBSR").Text)
@@ -181,14 +169,14 @@ Public Class DataEntryTests
     Public Sub ModelParametersAreSavedAndReadBackOnReopening()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        Click(ssp, "ts_DataEntry", "tsb_ModelParameters")
-        Click(ssp, "ts_ModelParameters", "tsb_MainParameters")
+        ClickTool(ssp, "ts_DataEntry", "tsb_ModelParameters")
+        ClickTool(ssp, "ts_ModelParameters", "tsb_MainParameters")
         Find(Of Button)(ssp, "btn_MO_Stdev").PerformClick()
         Dim dg_Settings As DataGrid = Find(Of DataGrid)(ssp, "dg_ModelSettings")
         TypeCell(dg_Settings, 0, 1, "50")
         TypeCell(dg_Settings, 1, 1, "5")
         ' An import of 2 females aged 2 to 4 in year 5
-        Click(ssp, "ts_ModelParameters", "tsb_ImportExport")
+        ClickTool(ssp, "ts_ModelParameters", "tsb_ImportExport")
         Dim dg_IE As DataGrid = Find(Of DataGrid)(ssp, "dg_ImportExport")
         Find(Of Button)(ssp, "btn_IEYes").PerformClick()
         Find(Of Button)(ssp, "btn_AddIE").PerformClick()
@@ -199,7 +187,7 @@ Public Class DataEntryTests
         TypeCell(dg_IE, 0, 6, "4")
         TypeCell(dg_IE, 0, 7, "5")
         ' A catastrophe: 10% a year, both sexes aged 0 to 5, mortality 0.5
-        Click(ssp, "ts_ModelParameters", "tsb_Catastrophes")
+        ClickTool(ssp, "ts_ModelParameters", "tsb_Catastrophes")
         Find(Of Button)(ssp, "btn_CatYes").PerformClick()
         Find(Of Button)(ssp, "btn_AddCat").PerformClick()
         Dim dg_Cat As DataGrid = Find(Of DataGrid)(ssp, "dg_Catastrophes")
@@ -210,7 +198,7 @@ Public Class DataEntryTests
         PickCell(dg_Cat, 0, 7, "cmbx_Catastrophes2", "Mortality")
         TypeCell(dg_Cat, 0, 8, "0.5")
         ' Inbreeding: females aged 1 to 10 past an inbreeding of 0.1 breed at 0.2
-        Click(ssp, "ts_ModelParameters", "tsb_Inbreeding")
+        ClickTool(ssp, "ts_ModelParameters", "tsb_Inbreeding")
         Find(Of Button)(ssp, "btn_ICEYes").PerformClick()
         Find(Of Button)(ssp, "btn_AddICE").PerformClick()
         Dim dg_ICE As DataGrid = Find(Of DataGrid)(ssp, "dg_Inbreeding")
@@ -221,7 +209,7 @@ Public Class DataEntryTests
         Find(Of Button)(ssp, "btn_InitialICE").PerformClick()
         PickCell(dg_ICE, 0, 7, "cmbx_Inbreeding2", "Prob. of Breeding")
         TypeCell(dg_ICE, 0, 8, "0.2")
-        Click(ssp, "ts_Main", "tsb_Save")
+        ClickTool(ssp, "ts_Main", "tsb_Save")
         Assert.Equal({"1", "1", "Import", "", "2", "Female", "2", "4", "5"}, Lines("IEGRID"))
 
         ssp = Reopen(ssp, "Tigers")
@@ -240,10 +228,10 @@ Public Class DataEntryTests
     Public Sub QxTypedIntoModelMaleTableIsSavedAndReadBackOnReopening()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        Click(ssp, "ts_DataEntry", "tsb_DataTables")
-        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_DataEntry", "tsb_DataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         TypeCell(Find(Of DataGrid)(ssp, "dg_ModelMaleData"), 5, 1, "0.05")
-        Click(ssp, "ts_Main", "tsb_Save")
+        ClickTool(ssp, "ts_Main", "tsb_Save")
         Assert.Equal("0.05", Lines("MMDGRID")(1 + 5 * 4))
         ssp = Reopen(ssp, "Tigers")
         Assert.Equal("0.05", Find(Of DataGrid)(ssp, "dg_ModelMaleData")(5, 1).ToString())
@@ -294,17 +282,17 @@ Public Class DataEntryTests
 
     ''' <summary>Goes to the Run page, has the deterministic run refused, and comes back to data entry.</summary>
     Private Shared Sub RunRefused(ByVal ssp As Form, ByVal str_Message As String)
-        Click(ssp, "ts_Main", "tsb_Run")
+        ClickTool(ssp, "ts_Main", "tsb_Run")
         Refused(ssp, "btn_RunDeterministic", str_Message)
-        Click(ssp, "ts_Main", "tsb_DataEntry")
+        ClickTool(ssp, "ts_Main", "tsb_DataEntry")
     End Sub
 
     <Fact>
     Public Sub RunRefusesLifeTablesAndParametersThatBreakTheRules()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        Click(ssp, "ts_DataEntry", "tsb_DataTables")
-        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_DataEntry", "tsb_DataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Dim dg_Male As DataGrid = Find(Of DataGrid)(ssp, "dg_ModelMaleData")
         ' the male table: a Qx above 1, a second Qx of 1 before the last, no Qx of 1 at all
         TypeCell(dg_Male, 5, 1, "1.5")
@@ -317,7 +305,7 @@ Public Class DataEntryTests
         TypeCell(dg_Male, 16, 1, "1")
         ' the extraction leaves the breeding group and model settings to the user
         RunRefused(ssp, Messages.ValidField("number of females per breeding group"))
-        Click(ssp, "ts_DataEntry", "tsb_ModelParameters")
+        ClickTool(ssp, "ts_DataEntry", "tsb_ModelParameters")
         TypeCell(Find(Of DataGrid)(ssp, "dg_SpeciesBiology"), 1, 1, "1")
         TypeCell(Find(Of DataGrid)(ssp, "dg_SpeciesBiology"), 2, 1, "1")
         RunRefused(ssp, Messages.ValidField("number of model years"))
@@ -328,13 +316,13 @@ Public Class DataEntryTests
     Public Sub AgeClassAndOffspringCountsThatAreNotNumbersOrShrinkTheTableAreRefused()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        Click(ssp, "ts_DataEntry", "tsb_DataTables")
-        Click(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_DataEntry", "tsb_DataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Find(Of TextBox)(ssp, "tbx_MaleAC").Text = "12"
         Refused(ssp, "btn_AdjustMaleAC", Messages.AgeClassDecrease)
         Find(Of TextBox)(ssp, "tbx_MaleAC").Text = "twenty"
         Refused(ssp, "btn_AdjustMaleAC", Messages.ValidField("total number of age classes"))
-        Click(ssp, "ts_DataTables", "tsb_Offspring")
+        ClickTool(ssp, "ts_DataTables", "tsb_Offspring")
         Find(Of TextBox)(ssp, "tbx_OffspringEntries").Text = ""
         Refused(ssp, "btn_OffspringTableCreate", Messages.ValidField("max number of offspring"))
         Find(Of TextBox)(ssp, "tbx_OffspringEntries").Text = "two"

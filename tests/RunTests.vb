@@ -9,16 +9,6 @@ Public Class RunTests
         CloseAll()
     End Sub
 
-    ''' <summary>
-    ''' Clicks a toolstrip button as the mouse does: under mono only a mouse click on the strip
-    ''' raises ItemClicked, ToolStripItem.PerformClick raises the item's Click alone.
-    ''' </summary>
-    Private Shared Sub Tool(ByVal root As Control, ByVal str_Strip As String, ByVal str_Button As String)
-        Dim ts As ToolStrip = Find(Of ToolStrip)(root, str_Strip)
-        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(ts.Items(str_Button))})
-        Application.DoEvents()
-    End Sub
-
     Private Shared Sub Click(ByVal root As Control, ByVal str_Button As String)
         Find(Of Button)(root, str_Button).PerformClick()
         Application.DoEvents()
@@ -43,9 +33,9 @@ Public Class RunTests
     ''' named model options and opens the Run page.
     ''' </summary>
     Private Shared Sub FillMainParameters(ByVal ssp As Form, ByVal ParamArray str_Options() As String)
-        Tool(ssp, "ts_Main", "tsb_DataEntry")
-        Tool(ssp, "ts_DataEntry", "tsb_ModelParameters")
-        Tool(ssp, "ts_ModelParameters", "tsb_MainParameters")
+        ClickTool(ssp, "ts_Main", "tsb_DataEntry")
+        ClickTool(ssp, "ts_DataEntry", "tsb_ModelParameters")
+        ClickTool(ssp, "ts_ModelParameters", "tsb_MainParameters")
         Dim dg_Settings As DataGrid = Find(Of DataGrid)(ssp, "dg_ModelSettings")
         dg_Settings(0, 1) = "10"
         dg_Settings(1, 1) = "5"
@@ -57,7 +47,7 @@ Public Class RunTests
         For Each str_Option As String In str_Options
             Click(ssp, str_Option)
         Next
-        Tool(ssp, "ts_Main", "tsb_Run")
+        ClickTool(ssp, "ts_Main", "tsb_Run")
     End Sub
 
     Private Shared Function ReadyProject(ByVal ParamArray str_Options() As String) As Form
@@ -82,9 +72,9 @@ Public Class RunTests
         ' it telescopes to (N10 / N0) ^ (1/10).
         Dim dbl_Lambda As Double = CDbl(File.ReadAllLines(ResultFile("Deterministic", "DET_STATS"))(0))
         Assert.Equal((CInt(al_N(10)) / 9) ^ 0.1, dbl_Lambda, 10)
-        Tool(ssp, "ts_Main", "tsb_Results")
-        Tool(ssp, "ts_Results", "tsb_ResultTables")
-        Tool(ssp, "ts_ResultTables", "tsb_DemSummary")
+        ClickTool(ssp, "ts_Main", "tsb_Results")
+        ClickTool(ssp, "ts_Results", "tsb_ResultTables")
+        ClickTool(ssp, "ts_ResultTables", "tsb_DemSummary")
         Dim dt_Summary As DataTable = Table(ssp, "dg_DemSummary")
         Assert.Equal("Lambda Det", dt_Summary.Rows(2)(0))
         Assert.Equal(StringFunctions.AesthicRounder(dbl_Lambda), dt_Summary.Rows(2)(1))
@@ -102,9 +92,9 @@ Public Class RunTests
         Assert.Equal(5, str_Rows.Length)
         Assert.All(str_Rows, Sub(r) Assert.Equal("9", r.Split(","c)(0)))
         Assert.All(str_Rows, Sub(r) Assert.Equal(11, r.Split(","c).Length))
-        Tool(ssp, "ts_Main", "tsb_Results")
-        Tool(ssp, "ts_Results", "tsb_ResultTables")
-        Tool(ssp, "ts_ResultTables", "tsb_DemSummary")
+        ClickTool(ssp, "ts_Main", "tsb_Results")
+        ClickTool(ssp, "ts_Results", "tsb_ResultTables")
+        ClickTool(ssp, "ts_ResultTables", "tsb_DemSummary")
         ' Summary: the settings, the initial size and the saved mean final size.
         Dim dt_Dem As DataTable = Table(ssp, "dg_DemSummary")
         Assert.Equal("10", dt_Dem.Rows(0)(1))
@@ -115,15 +105,15 @@ Public Class RunTests
         Assert.Equal(11, al_Male.Count)
         Assert.Equal(StringFunctions.AesthicRounder(CDbl(al_Male(10)) + CDbl(al_Female(10))), dt_Dem.Rows(6)(1))
         ' Details: year rows after the scenario and header rows; year 10 holds the same mean.
-        Tool(ssp, "ts_ResultTables", "tsb_DemDetails")
+        ClickTool(ssp, "ts_ResultTables", "tsb_DemDetails")
         Dim dt_Details As DataTable = Table(ssp, "dg_DemDetails")
         Assert.Equal("10", dt_Details.Rows(12)(0))
         Assert.Equal(dt_Dem.Rows(6)(1), dt_Details.Rows(12)(1))
         ' Genetics: gene diversity starts from the studbook's kinship, its year 10 mean is saved.
-        Tool(ssp, "ts_ResultTables", "tsb_GenSummary")
+        ClickTool(ssp, "ts_ResultTables", "tsb_GenSummary")
         Dim al_GD As ArrayList = LoadFunctions.LoadStochastic_GD("Baseline")
         Assert.Equal(StringFunctions.AesthicRounder(CDbl(al_GD(0))), Table(ssp, "dg_GenSummary").Rows(2)(1))
-        Tool(ssp, "ts_ResultTables", "tsb_GenDetails")
+        ClickTool(ssp, "ts_ResultTables", "tsb_GenDetails")
         Assert.Equal(StringFunctions.AesthicRounder(CDbl(al_GD(10))), Table(ssp, "dg_GenDetails").Rows(12)(1))
     End Sub
 
@@ -155,8 +145,8 @@ Public Class RunTests
         Assert.StartsWith("Without loss", str_Normal)
         Assert.True(CInt(str_Normal.Substring(str_Normal.LastIndexOf("N = ") + 4)) > 0)
         Assert.EndsWith("N = 0", str_Loss.TrimEnd())
-        Tool(ssp, "ts_Main", "tsb_Results")
-        Tool(ssp, "ts_Results", "tsb_ResilienceResults")
+        ClickTool(ssp, "ts_Main", "tsb_Results")
+        ClickTool(ssp, "ts_Results", "tsb_ResilienceResults")
         Dim row As DataRow = Table(ssp, "dg_ResilienceResults").Rows(0)
         Assert.Equal(str_Normal.Replace(vbCr, "").TrimEnd(), row(1).ToString().Replace(vbCr, ""))
         Assert.EndsWith("N = 0", row(2).ToString())
@@ -181,8 +171,8 @@ Public Class RunTests
     ''' it as the manager's Load does; returns the reopened form.
     ''' </summary>
     Private Shared Function NewScenario(ByVal ssp As Form, ByVal str_Name As String) As Form
-        Tool(ssp, "ts_Main", "tsb_ScenarioManager")
-        Tool(ssp, "ts_ScenarioManager", "tsb_SM_Manager")
+        ClickTool(ssp, "ts_Main", "tsb_ScenarioManager")
+        ClickTool(ssp, "ts_ScenarioManager", "tsb_SM_Manager")
         CallStep(ssp, "CreateScenarioFromScenario", MainModule.CurrentScenario, str_Name, ".")
         CallStep(ssp, "RefreshScenarioLists")
         CallStep(ssp, "LoadResults")
@@ -207,8 +197,8 @@ Public Class RunTests
         Find(Of DataGrid)(ssp, "dg_SpeciesBiology")(1, 1) = "2"
         Click(ssp, "btn_RunDeterministic")
         Click(ssp, "btn_RunStochastic")
-        Tool(ssp, "ts_Main", "tsb_Results")
-        Tool(ssp, "ts_Results", "tsb_ResultGraphs")
+        ClickTool(ssp, "ts_Main", "tsb_Results")
+        ClickTool(ssp, "ts_Results", "tsb_ResultGraphs")
         ' Both scenarios checked; stochastic total N, then deterministic total N picked.
         Dim clbx As CheckedListBox = Find(Of CheckedListBox)(ssp, "clbx_GraphScenSelect")
         For i As Integer = 0 To clbx.Items.Count - 1
@@ -272,8 +262,8 @@ Public Class RunTests
         CloseAll()
         ssp = New SingleSpeciesForm("Tigers")
         ssp.Show()
-        Tool(ssp, "ts_Main", "tsb_Results")
-        Tool(ssp, "ts_Results", "tsb_RiskResults")
+        ClickTool(ssp, "ts_Main", "tsb_Results")
+        ClickTool(ssp, "ts_Results", "tsb_RiskResults")
         Assert.Equal("OVERALL RISK LEVEL = CRITICAL", Find(Of Label)(ssp, "lbl_OverallRisk").Text)
         Dim dg As DataGrid = Find(Of DataGrid)(ssp, "dg_RiskResults")
         Dim str_Categories As String() = {"CRITICAL", "ENDANGERED", "VULNERABLE", "LOW RISK"}
@@ -293,7 +283,7 @@ Public Class RunTests
         Next
         Assert.Equal(Color.LightBlue.ToArgb(), PaintedColour(dg, 0, 1))
         ' Comparative risk: a result/category column pair per scenario, the overall level on top.
-        Tool(ssp, "ts_Results", "tsb_ComparativeRiskResults")
+        ClickTool(ssp, "ts_Results", "tsb_ComparativeRiskResults")
         Dim dt As DataTable = Table(ssp, "dg_CRR")
         For Each pair As String() In {New String() {"Baseline", "CRITICAL", "ENDANGERED"}, New String() {"Managed", "VULNERABLE", "LOW RISK"}}
             Dim i_Col As Integer = Array.IndexOf(dt.Rows(0).ItemArray, "Scenario" & vbCrLf & pair(0))
@@ -308,8 +298,8 @@ Public Class RunTests
     Public Sub AgePyramidGraphShowsModeledYears()
         Dim ssp As Form = ReadyProject("btn_MO_AP")
         Click(ssp, "btn_RunStochastic")
-        Tool(ssp, "ts_Main", "tsb_Results")
-        Tool(ssp, "ts_Results", "tsb_AgePyramidGraphs")
+        ClickTool(ssp, "ts_Main", "tsb_Results")
+        ClickTool(ssp, "ts_Results", "tsb_AgePyramidGraphs")
         Find(Of TextBox)(ssp, "tbx_InputYearAPG").Text = "5"
         Click(ssp, "btn_InputYearAPG")
         ' Year 5 shows the saved mean number of each age and sex; males plotted to the left.
@@ -358,12 +348,12 @@ Public Class RunTests
     Public Sub RunIsRefusedWhileTheModelIsInvalid()
         Dim ssp As Form = ReadyProject()
         ' A model male life table with no Qx of 1, then one with a Qx after the 1.
-        Tool(ssp, "ts_Main", "tsb_DataEntry")
-        Tool(ssp, "ts_DataEntry", "tsb_DataTables")
-        Tool(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_Main", "tsb_DataEntry")
+        ClickTool(ssp, "ts_DataEntry", "tsb_DataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Dim dg_Male As DataGrid = Find(Of DataGrid)(ssp, "dg_ModelMaleData")
         Dim refused = Sub(str_Message As String)
-                          Tool(ssp, "ts_Main", "tsb_Run")
+                          ClickTool(ssp, "ts_Main", "tsb_Run")
                           Dim ex As InvalidOperationException = Assert.Throws(Of InvalidOperationException)(Sub() Click(ssp, "btn_RunAll"))
                           Assert.Contains(str_Message, ex.Message)
                       End Sub

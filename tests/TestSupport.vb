@@ -31,6 +31,7 @@ Friend Module TestSupport
         ' Under mono PerformClick raises only the item's Click; a mouse click also raises ItemClicked.
         Dim ts As ToolStrip = Find(Of ToolStrip)(root, str_Strip)
         GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(ts.Items(str_Button))})
+        ts.Items(str_Button).PerformClick()
         Application.DoEvents()
     End Sub
 
