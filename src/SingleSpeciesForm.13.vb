@@ -147,6 +147,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '-------------------------------------------------------------------
         ' Set dg, remove old table styles, add new
         '-------------------------------------------------------------------
+        ' Mono leaves the old current cell's edit box on screen (showing its old name) when the
+        ' styles are cleared while the grid is bound; unbinding first ends that edit.
+        Me.dg_ScenarioManager.DataSource = Nothing
         Me.dg_ScenarioManager.TableStyles.Clear()
         Me.dg_ScenarioManager.TableStyles.Add(tablestyle)
         Me.dg_ScenarioManager.DataSource = dt_Table
@@ -374,6 +377,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '-------------------------------------------------------------------
         ' Set dg, remove old table styles, add new
         '-------------------------------------------------------------------
+        ' Unbound first for the same mono edit box as in dg_ScenarioManager_Create.
+        dg_SA_Preview.DataSource = Nothing
         dg_SA_Preview.TableStyles.Clear()
         Me.dg_SA_Preview.TableStyles.Add(tablestyle)
         dg_SA_Preview.DataSource = dt_Table
