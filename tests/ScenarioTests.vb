@@ -7,20 +7,6 @@ Public Class ScenarioTests
     End Sub
 
     ''' <summary>
-    ''' Clicks a toolstrip button as the mouse does: mono's ToolStripItem.PerformClick raises only the
-    ''' item's Click, while the forms listen to the strip's ItemClicked.
-    ''' </summary>
-    Private Shared Sub ClickItem(ByVal root As Control, ByVal str_Strip As String, ByVal str_Button As String)
-        Dim ts As ToolStrip = Find(Of ToolStrip)(root, str_Strip)
-        Try
-            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(ts.Items(str_Button))})
-        Catch ex As Reflection.TargetInvocationException
-            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-        End Try
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>
     ''' Clicks a button while answering the boxes it shows: each input box gets the next text typed
     ''' and OK, each message box OK.
     ''' </summary>
@@ -45,8 +31,8 @@ Public Class ScenarioTests
     ''' <summary>Opens the scenario manager page of the project form shown now.</summary>
     Private Shared Function Manager() As Form
         Dim ssp As Form = OpenForm(Of SingleSpeciesForm)()
-        ClickItem(ssp, "ts_Main", "tsb_ScenarioManager")
-        ClickItem(ssp, "ts_ScenarioManager", "tsb_SM_Manager")
+        ClickTool(ssp, "ts_Main", "tsb_ScenarioManager")
+        ClickTool(ssp, "ts_ScenarioManager", "tsb_SM_Manager")
         Return ssp
     End Function
 
@@ -72,22 +58,22 @@ Public Class ScenarioTests
         For i As Integer = 0 To 3
             settings.Rows(i)(1) = {"20", "5", "1", "0.9"}(i)
         Next
-        ClickItem(ssp, "ts_Main", "tsb_Save")
+        ClickTool(ssp, "ts_Main", "tsb_Save")
     End Sub
 
     <Fact>
     Public Sub ClipboardCollectsTablesChartsAndExtractionWithNotesAndClears()
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
-        ClickItem(ssp, "ts_DataEntry", "tsb_DataTables")
-        ClickItem(ssp, "ts_DataTables", "tsb_MaleDataTables")
+        ClickTool(ssp, "ts_DataEntry", "tsb_DataTables")
+        ClickTool(ssp, "ts_DataTables", "tsb_MaleDataTables")
         Find(Of TextBox)(ssp, "tbx_Notes").Text = "males from both zoos"
         Find(Of Button)(ssp, "btn_ActualMaleDataCC").PerformClick()
-        ClickItem(ssp, "ts_DataTables", "tsb_Offspring")
+        ClickTool(ssp, "ts_DataTables", "tsb_Offspring")
         Find(Of Button)(ssp, "btn_OffspringCC").PerformClick()
-        ClickItem(ssp, "ts_DataEntry", "tsb_StudbookExtraction")
+        ClickTool(ssp, "ts_DataEntry", "tsb_StudbookExtraction")
         Find(Of Button)(ssp, "btn_ExtractCC").PerformClick()
-        ClickItem(ssp, "ts_Main", "tsb_Clipboard")
+        ClickTool(ssp, "ts_Main", "tsb_Clipboard")
         Dim str_Text As String = Find(Of RichTextBox)(ssp, "rtbx_Clipboard").Text
         ' The male table's rows (class 2: Qx 0.125 of 8 at risk) come before the page's notes.
         Assert.Matches("Actual Male Data Table\s+Age\(x\)\s*Qx[\s\S]*0\.125\s*8[\s\S]*Male Data Notes: males from both zoos", str_Text)
@@ -145,8 +131,8 @@ Public Class ScenarioTests
         NewProgramFolders()
         Dim ssp As Form = ExtractedProject("Tigers")
         FillParameters(ssp)
-        ClickItem(ssp, "ts_Main", "tsb_ScenarioManager")
-        ClickItem(ssp, "ts_ScenarioManager", "tsb_SM_Sensitivity")
+        ClickTool(ssp, "ts_Main", "tsb_ScenarioManager")
+        ClickTool(ssp, "ts_ScenarioManager", "tsb_SM_Sensitivity")
         Find(Of ComboBox)(ssp, "cmbx_CreateSA").SelectedItem = "Range of Values"
         Find(Of Button)(ssp, "btn_CreateSA").PerformClick()
         Dim options As DataTable = DirectCast(Find(Of DataGrid)(ssp, "dg_SA_Options").DataSource, DataTable)
@@ -190,7 +176,7 @@ Public Class ScenarioTests
         ssp = Manager()
         SelectScenarios(ssp, "Second")
         Assert.Contains("You cannot delete the currently loaded scenario.", Assert.Throws(Of InvalidOperationException)(Sub() Click(ssp, "btn_DeleteScenarios")).Message)
-        Assert.Contains("You must load the baseline scenario", Assert.Throws(Of InvalidOperationException)(Sub() ClickItem(ssp, "ts_ScenarioManager", "tsb_SM_Sensitivity")).Message)
+        Assert.Contains("You must load the baseline scenario", Assert.Throws(Of InvalidOperationException)(Sub() ClickTool(ssp, "ts_ScenarioManager", "tsb_SM_Sensitivity")).Message)
         Assert.Same(Find(Of TabPage)(ssp, "tpg_SM_Manager"), Find(Of TabControl)(ssp, "tct_ScenarioManager").SelectedTab)
         Assert.True(Directory.Exists(ScenarioFile("Baseline", "Setup")))
         Assert.True(Directory.Exists(ScenarioFile("Second", "Setup")))

@@ -30,7 +30,11 @@ Friend Module TestSupport
     Friend Sub ClickTool(ByVal root As Control, ByVal str_Strip As String, ByVal str_Button As String)
         ' Under mono PerformClick raises only the item's Click; a mouse click also raises ItemClicked.
         Dim ts As ToolStrip = Find(Of ToolStrip)(root, str_Strip)
-        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(ts.Items(str_Button))})
+        Try
+            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(ts.Items(str_Button))})
+        Catch ex As Reflection.TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
         ts.Items(str_Button).PerformClick()
         Application.DoEvents()
     End Sub
