@@ -11,6 +11,8 @@ Friend NotInheritable Class DirectoryFunctions
         For i = 0 To Path.GetInvalidFileNameChars.Length - 1
             If (str_Name.Contains(Path.GetInvalidFileNameChars(i))) Then Return True
         Next
+        ' Mono's list holds only "/" and the null character; a backslash would make nested folders.
+        If str_Name.IndexOfAny(("\:*?""<>|" & vbTab).ToCharArray()) >= 0 Then Return True
 
         Return False
     End Function
