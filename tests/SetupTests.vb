@@ -108,7 +108,7 @@ Public Class SetupTests
         Next
         CreateSpaceRiskProject("Cats", "Tigers", "Lions")
         Find(Of TextBox)(OpenForm(Of SpaceRiskForm)(), "tbx_Iterations").Text = "3"
-        ClickItem(OpenForm(Of SpaceRiskForm)(), "ts_Main", "tsb_Save")
+        ClickTool(OpenForm(Of SpaceRiskForm)(), "ts_Main", "tsb_Save")
         CloseAll()
 
         Dim sf As SetupForm = ShowSetupPage("tsb_SRAPLoad")
@@ -136,22 +136,12 @@ End Class
 ''' <summary>Steps on the setup screen shared by SetupTests and SpaceRiskTests.</summary>
 Friend Module SetupScreen
 
-    ''' <summary>
-    ''' A mouse click on a toolstrip item: under mono, ToolStripItem.PerformClick raises only the
-    ''' item's Click, not the strip's ItemClicked that the forms handle.
-    ''' </summary>
-    Friend Sub ClickItem(ByVal root As Control, ByVal str_Strip As String, ByVal str_Item As String)
-        Dim ts As ToolStrip = Find(Of ToolStrip)(root, str_Strip)
-        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ts, {New ToolStripItemClickedEventArgs(ts.Items(str_Item))})
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>A new setup screen past its About page, on the page of the given ts_Setup button.</summary>
     Friend Function ShowSetupPage(ByVal str_Button As String) As SetupForm
         Dim sf As New SetupForm
         sf.Show()
         Find(Of Button)(sf, "btn_Continue").PerformClick()
-        ClickItem(sf, "ts_Setup", str_Button)
+        ClickTool(sf, "ts_Setup", str_Button)
         Return sf
     End Function
 

@@ -30,7 +30,7 @@ Public Class SpaceRiskTests
             Dim dg As DataGrid = Find(Of DataGrid)(ssp, "dg_SpeciesBiology")
             dg.Item(1, 1) = "2"
             dg.Item(2, 1) = "1"
-            ClickItem(ssp, "ts_Main", "tsb_Save")
+            ClickTool(ssp, "ts_Main", "tsb_Save")
             CloseAll()
         Next
         Dim srf As SpaceRiskForm = CreateSpaceRiskProject("Cats", "Tigers", "Lions")
@@ -56,7 +56,7 @@ Public Class SpaceRiskTests
         Assert.True(srf.IsDisposed)
         Dim sf As SetupForm = OpenForm(Of SetupForm)()
         Find(Of Button)(sf, "btn_Continue").PerformClick()
-        ClickItem(sf, "ts_Setup", "tsb_SRAPLoad")
+        ClickTool(sf, "ts_Setup", "tsb_SRAPLoad")
         Find(Of ListView)(sf, "lvw_SRAPLoad").Items(0).Selected = True
         Find(Of Button)(sf, "btn_SRAPLoad").PerformClick()
         srf = OpenForm(Of SpaceRiskForm)()
@@ -85,7 +85,7 @@ Public Class SpaceRiskTests
     Public Sub ReportClipboardSaveAndMenus()
         Dim srf As SpaceRiskForm = PlainSpaceRiskProject()
         Find(Of TextBox)(srf, "tbx_Iterations").Text = "7"
-        ClickItem(srf, "ts_Main", "tsb_Report")
+        ClickTool(srf, "ts_Main", "tsb_Report")
         Assert.Same(Find(Of TabPage)(srf, "tpg_Report"), Find(Of TabControl)(srf, "tct_Main").SelectedTab)
         Find(Of TextBox)(srf, "tbx_ProjectTitle").Text = "Big cat spaces"
         Find(Of Button)(srf, "btn_GenerateReport").PerformClick()
@@ -96,15 +96,15 @@ Public Class SpaceRiskTests
         Assert.Contains("Tigers", str_Report)
         Assert.Contains("Spaces for Low Risk", str_Report)
 
-        ClickItem(srf, "ts_Main", "tsb_Results")
+        ClickTool(srf, "ts_Main", "tsb_Results")
         Find(Of Button)(srf, "btn_RiskReportCC").PerformClick()
-        ClickItem(srf, "ts_Main", "tsb_Clipboard")
+        ClickTool(srf, "ts_Main", "tsb_Clipboard")
         Assert.Same(Find(Of TabPage)(srf, "tpg_Clipboard"), Find(Of TabControl)(srf, "tct_Main").SelectedTab)
         Assert.Contains("Space and Risk Analysis Data Table", Find(Of RichTextBox)(srf, "rtbx_Clipboard").Text)
         Assert.True(DirectCast(Find(Of ToolStrip)(srf, "ts_Main").Items("tsb_Clipboard"), ToolStripButton).Checked)
 
         Dim str_Iterations As String = MainModule.CurrentProjectDirectory & "/Setup/ITERATIONS"
-        ClickItem(srf, "ts_Main", "tsb_Save")
+        ClickTool(srf, "ts_Main", "tsb_Save")
         Assert.Equal("7", File.ReadAllText(str_Iterations).Trim())
         Dim menus As ToolStripItemCollection = Find(Of MenuStrip)(srf, "ms_Main").Items
         Dim fileMenu As ToolStripMenuItem = DirectCast(menus("tsmi_File"), ToolStripMenuItem)
