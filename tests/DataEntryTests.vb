@@ -10,10 +10,6 @@ Public Class DataEntryTests
         Return MainModule.CurrentProjectDirectory & "/Scenarios/" & MainModule.CurrentScenario & "/Notes/" & str_Page
     End Function
 
-    Private Shared Function Lines(ByVal str_Setup As String) As String()
-        Return File.ReadAllLines(SetupFile(str_Setup))
-    End Function
-
     ''' <summary>A saved grid row found by its first value (grid files: a row count, then each row's values one a line).</summary>
     Private Shared Function GridRow(ByVal str_Setup As String, ByVal i_Columns As Integer, ByVal str_ID As String) As String()
         Dim str_Lines As String() = Lines(str_Setup)

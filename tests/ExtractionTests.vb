@@ -6,10 +6,6 @@ Public Class ExtractionTests
         CloseAll()
     End Sub
 
-    Private Shared Function Lines(ByVal str_Setup As String) As String()
-        Return File.ReadAllLines(SetupFile(str_Setup))
-    End Function
-
     <Fact>
     Public Sub ExtractionSavesStudbookTablesAndReopensOnLivingPopulation()
         NewProgramFolders()

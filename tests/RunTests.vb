@@ -367,7 +367,7 @@ Public Class RunTests
         Find(Of DataGrid)(ssp, "dg_ModelSettings")(1, 1) = "0"
         refused("number of model iterations")
         ' Nothing was saved or run.
-        Assert.Equal("1", File.ReadAllLines(SetupFile("MMDGRID"))(1 + 16 * 4))
+        Assert.Equal("1", Lines("MMDGRID")(1 + 16 * 4))
         Assert.Empty(Directory.GetFiles(MainModule.CurrentProjectDirectory & "/Scenarios/Baseline/Results", "*", SearchOption.AllDirectories))
     End Sub
 

@@ -136,15 +136,6 @@ End Class
 ''' <summary>Steps on the setup screen shared by SetupTests and SpaceRiskTests.</summary>
 Friend Module SetupScreen
 
-    ''' <summary>A new setup screen past its About page, on the page of the given ts_Setup button.</summary>
-    Friend Function ShowSetupPage(ByVal str_Button As String) As SetupForm
-        Dim sf As New SetupForm
-        sf.Show()
-        Find(Of Button)(sf, "btn_Continue").PerformClick()
-        ClickTool(sf, "ts_Setup", str_Button)
-        Return sf
-    End Function
-
     ''' <summary>Selects a project in one SRAP list and presses add (or remove) to move it to the other.</summary>
     Friend Sub MoveProject(ByVal sf As SetupForm, ByVal str_Name As String, ByVal b_Add As Boolean)
         Dim lvw As ListView = Find(Of ListView)(sf, If(b_Add, "lvw_SRAPCreateAvailable", "lvw_SRAPCreateLoaded"))

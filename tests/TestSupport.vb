@@ -39,12 +39,18 @@ Friend Module TestSupport
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Creates a single-species project through the setup screen and returns its open form.</summary>
-    Friend Function CreateProject(ByVal str_Name As String) As Form
+    ''' <summary>A new setup screen past its About page, on the page of the given ts_Setup button.</summary>
+    Friend Function ShowSetupPage(ByVal str_Button As String) As SetupForm
         Dim sf As New SetupForm
         sf.Show()
         Find(Of Button)(sf, "btn_Continue").PerformClick()
-        ClickTool(sf, "ts_Setup", "tsb_SSPCreate")
+        ClickTool(sf, "ts_Setup", str_Button)
+        Return sf
+    End Function
+
+    ''' <summary>Creates a single-species project through the setup screen and returns its open form.</summary>
+    Friend Function CreateProject(ByVal str_Name As String) As Form
+        Dim sf As SetupForm = ShowSetupPage("tsb_SSPCreate")
         Find(Of TextBox)(sf, "tbx_SSPName").Text = str_Name
         Find(Of TextBox)(sf, "tbx_SSPDescription").Text = "test project"
         Find(Of Button)(sf, "btn_SSPCreate").PerformClick()
@@ -93,6 +99,11 @@ Friend Module TestSupport
     ''' <summary>A setup file of the current project's current scenario.</summary>
     Friend Function SetupFile(ByVal str_Name As String) As String
         Return MainModule.CurrentProjectDirectory & "/Scenarios/" & MainModule.CurrentScenario & "/Setup/" & str_Name
+    End Function
+
+    ''' <summary>The lines of a setup file of the current scenario.</summary>
+    Friend Function Lines(ByVal str_Setup As String) As String()
+        Return File.ReadAllLines(SetupFile(str_Setup))
     End Function
 
     Friend Function OpenForm(Of T As Form)() As T
