@@ -20,7 +20,13 @@ Module GlobalFunctions
     End Sub
 
     Friend Sub LaunchHelp()
-        Call System.Diagnostics.Process.Start(ApplicationDirectory & "\ZooRisk_Manual_3_80.pdf")
+        Dim str_Manual As String = System.IO.Path.Combine(ApplicationDirectory, "ZooRisk_Manual_3_80.pdf")
+        ' Mono tries to run a document as a program, so on Unix the desktop's opener is given it.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Call System.Diagnostics.Process.Start("xdg-open", """" & str_Manual & """")
+        Else
+            Call System.Diagnostics.Process.Start(str_Manual)
+        End If
     End Sub
 
     Friend Sub DebugAssert(ByVal bool_Condition As Boolean)

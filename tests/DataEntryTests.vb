@@ -264,10 +264,24 @@ Public Class DataEntryTests
         Dim str_Manual As String = File.ReadAllText(Path.Combine(MainModule.ApplicationDirectory, "ZooRisk_Manual_3_80.pdf"))
         Assert.StartsWith("%PDF-1.4", str_Manual)
         Assert.Contains("(Imports and Exports)", str_Manual)
-        ' Mono starts no viewer for a document: it tries to run the file itself and refuses it as
-        ' not executable (error 5). Missing, it would say so (error 2).
-        Dim ex As Exception = Record.Exception(Sub() MenuItem("tsmi_Help", "tsmi_HelpManual").PerformClick())
-        If ex IsNot Nothing Then Assert.NotEqual(2, Assert.IsType(Of ComponentModel.Win32Exception)(ex).NativeErrorCode)
+        ' It goes to the desktop's opener: here an xdg-open of the test's own, first on PATH, that
+        ' writes down what it was given.
+        Dim str_Bin As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "zoorisk-test-" & Guid.NewGuid().ToString("N"))).FullName
+        Dim str_Opened As String = Path.Combine(str_Bin, "opened")
+        File.WriteAllText(Path.Combine(str_Bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s' ""$*"" > """ & str_Opened & """" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & Path.Combine(str_Bin, "xdg-open")).WaitForExit()
+        Dim str_Path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", str_Bin & ":" & str_Path)
+        Try
+            MenuItem("tsmi_Help", "tsmi_HelpManual").PerformClick()
+            For i As Integer = 1 To 100
+                If File.Exists(str_Opened) AndAlso File.ReadAllText(str_Opened) <> "" Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+        Finally
+            Environment.SetEnvironmentVariable("PATH", str_Path)
+        End Try
+        Assert.Equal(Path.Combine(MainModule.ApplicationDirectory, "ZooRisk_Manual_3_80.pdf"), File.ReadAllText(str_Opened))
     End Sub
 
     ''' <summary>Clicks a button that must be refused with the given message.</summary>
