@@ -20,6 +20,8 @@ Friend NotInheritable Class GridFunctions
                 End If
             Next
         Next
+        ' Mono's DataGrid does not repaint cells written through its indexer (Windows does).
+        dg_Destination.Invalidate()
         Return
     End Sub
 End Class

@@ -155,8 +155,14 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         cmbx.Left = dg.GetCurrentCellBounds.Left
         cmbx.Top = dg.GetCurrentCellBounds.Top
         ' The box shows the cell's current value. SafeString is used so an empty or DBNull cell
-        ' gives text rather than an error.
+        ' gives text rather than an error. Mono keeps the last pick selected when Text is not in
+        ' the list, so picking it again raised no SelectedIndexChanged; with Text set while the
+        ' list is empty, nothing is selected (as on Windows) and no event writes into the cell.
+        Dim obj_Items(cmbx.Items.Count - 1) As Object
+        cmbx.Items.CopyTo(obj_Items, 0)
+        cmbx.Items.Clear()
         cmbx.Text = CastFunctions.SafeString(dg(dg.CurrentCell))
+        cmbx.Items.AddRange(obj_Items)
     End Sub
 
     ''' <summary>

@@ -253,6 +253,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             ' years gives 7. Earlier values in column 5 are overwritten, not added to.
             dg_UnknownAge.Item(i, 5) = CastFunctions.SafeInteger(dg_UnknownAge.Item(i, 4)) + j
         Next
+        ' Mono's DataGrid does not repaint cells written through its indexer (Windows does).
+        dg_UnknownAge.Invalidate()
 
     End Sub
 
@@ -273,6 +275,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 dg_UnknownSex.Item(i, 1) = "Female"
             End If
         Next
+        ' Mono's DataGrid does not repaint cells written through its indexer (Windows does).
+        dg_UnknownSex.Invalidate()
     End Sub
 
 #End Region

@@ -960,6 +960,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             dg_Catastrophes(i_Index, 6) = FormatQxPBValues(dbl_MinPB, dbl_MaxPB)
 
         Next
+        ' Mono's DataGrid does not repaint cells written through its indexer (Windows does).
+        dg_Catastrophes.Invalidate()
 
     End Sub
 

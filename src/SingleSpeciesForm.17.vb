@@ -31,6 +31,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             dg_Inbreeding.Item(i_InbreedingRow, 5) = FormatQxPBValues(d_SexBaseline_QxPB, d_SexBaseline_QxChg)
             dg_Inbreeding.Item(i_InbreedingRow, 6) = FormatQxPBValues(d_SexIPYChg_QxPB, d_SexIPYChg_QxChg)
         Next i_InbreedingRow
+        ' Mono's DataGrid does not repaint cells written through its indexer (Windows does).
+        dg_Inbreeding.Invalidate()
 
     End Sub
 

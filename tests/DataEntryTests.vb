@@ -112,12 +112,15 @@ Public Class DataEntryTests
         Assert.Equal("0", Lines("EXCGRID")(0))
         Assert.Equal({"1005", "1009", "1018", "1012", "1017", "1020", "1021"}, Lines("ARFI").Where(Function(s) s <> "1022"))
         Assert.Contains("1022", Lines(If(str_Sex = "Male", "ARMI", "ARFI")))
-        ' Excluded is empty now: 1013 out again, with its reason picked from the list
+        ' Excluded is empty now: two animals out again, the same reason picked from the list for both
         Find(Of DataGrid)(ssp, "dg_Included").Select(0)
+        Find(Of DataGrid)(ssp, "dg_Included").Select(1)
         Find(Of Button)(ssp, "btn_CopyToExcluded").PerformClick()
         PickCell(Find(Of DataGrid)(ssp, "dg_Excluded"), 0, 1, "cmbx_Excluded", "Released")
+        PickCell(Find(Of DataGrid)(ssp, "dg_Excluded"), 1, 1, "cmbx_Excluded", "Released")
         ClickTool(ssp, "ts_Main", "tsb_Save")
-        Assert.Equal("Released", GridRow("EXCGRID", 9, "1013")(1))
+        Dim str_Excluded As String() = Lines("EXCGRID")
+        Assert.Equal({"2", "Released", "Released"}, {str_Excluded(0), str_Excluded(2), str_Excluded(11)})
     End Sub
 
     <Fact>
