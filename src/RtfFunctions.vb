@@ -120,6 +120,11 @@ Friend NotInheritable Class RtfFunctions
 	Friend Shared Function ToRtf(ByVal widths As Integer(), ByVal bool_HeaderBold As Boolean, ByVal bool_HeaderUnderline As Boolean, ByVal headers As String(), ByVal values As String(,)) As String
 		Dim i_WidthSum, i_Col, i_Row As Integer
 		Dim str_Ret As String = "\trowd\trgaph30"
+		' Mono's RichTextBox drops the table words \cell and \row, so there cells end in a tab and
+		' rows in a paragraph mark.
+		Dim bool_Unix As Boolean = Environment.OSVersion.Platform = PlatformID.Unix
+		Dim str_Cell As String = If(bool_Unix, "\tab ", "\cell ")
+		Dim str_Row As String = If(bool_Unix, "\par ", "\row")
 
 		'create table
 		i_WidthSum = 0
@@ -137,9 +142,9 @@ Friend NotInheritable Class RtfFunctions
 			If bool_HeaderUnderline Then str_Ret &= "\ul"
 			str_Ret &= " "
 			For i_Col = 0 To headers.Length - 1
-				str_Ret = str_Ret & headers(i_Col) & "\cell "
+				str_Ret = str_Ret & headers(i_Col) & str_Cell
 			Next
-			str_Ret &= "\row"
+			str_Ret &= str_Row
 			' Bold and underline are switched off after the header row so that value rows come out
 			' plain.
 			If bool_HeaderBold Then str_Ret &= "\b0"
@@ -150,9 +155,9 @@ Friend NotInheritable Class RtfFunctions
 		For i_Row = 0 To values.GetLength(0) - 1
 			str_Ret &= "\intbl "
 			For i_Col = 0 To values.GetLength(1) - 1
-				str_Ret = str_Ret & values(i_Row, i_Col) & "\cell "
+				str_Ret = str_Ret & values(i_Row, i_Col) & str_Cell
 			Next
-			str_Ret &= "\row"
+			str_Ret &= str_Row
 		Next
 
 		Return str_Ret

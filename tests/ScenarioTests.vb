@@ -75,8 +75,8 @@ Public Class ScenarioTests
         Find(Of Button)(ssp, "btn_ExtractCC").PerformClick()
         ClickTool(ssp, "ts_Main", "tsb_Clipboard")
         Dim str_Text As String = Find(Of RichTextBox)(ssp, "rtbx_Clipboard").Text
-        ' The male table's rows (class 2: Qx 0.125 of 8 at risk) come before the page's notes.
-        Assert.Matches("Actual Male Data Table\s+Age\(x\)\s*Qx[\s\S]*0\.125\s*8[\s\S]*Male Data Notes: males from both zoos", str_Text)
+        ' The male table's cells apart, a row a line (class 2: Qx 0.125 of 8 at risk), before the page's notes.
+        Assert.Matches("Actual Male Data Table\s+Age\(x\)\tQx\t[\s\S]*\n2\t0\.125\t8\tNO\t0\t?\n[\s\S]*Male Data Notes: males from both zoos", str_Text)
         Assert.Contains("Annual Number of Offspring Chart", str_Text)
         Assert.Contains("Fecundity Window: " & CStr(New Date(1990, 1, 1)) & " to " & CStr(New Date(2007, 12, 31)) & " in All Institutions", str_Text)
         Find(Of Button)(ssp, "btn_ClearClipboard").PerformClick()
@@ -121,9 +121,12 @@ Public Class ScenarioTests
         Assert.True(File.Exists(ScenarioFile("Original", "Results/Deterministic/DET_STATS")))
         Assert.False(File.Exists(ScenarioFile("Spare", "Results/Deterministic/DET_STATS")))
         ssp = Manager()
-        SelectScenarios(ssp, "Spare")
+        SelectScenarios(ssp, "Original", "Spare")
         Click(ssp, "btn_DeleteScenarios")
+        Assert.False(Directory.Exists(ScenarioFile("Original", "")))
         Assert.False(Directory.Exists(ScenarioFile("Spare", "")))
+        ' The rebuilt list (Baseline alone) has no row selected, so Load asks for one.
+        Assert.Contains("You must select one scenario.", Assert.Throws(Of InvalidOperationException)(Sub() Click(ssp, "btn_LoadScenario")).Message)
     End Sub
 
     <Fact>
