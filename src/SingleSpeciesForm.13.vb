@@ -148,7 +148,13 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         ' Set dg, remove old table styles, add new
         '-------------------------------------------------------------------
         ' Mono leaves the old current cell's edit box on screen (showing its old name) when the
-        ' styles are cleared while the grid is bound; unbinding first ends that edit.
+        ' styles are cleared while the grid is bound; unbinding first ends that edit. Mono also
+        ' keeps the rows' selection across a rebind (Windows starts with none): unselected first.
+        If GlobalFunctions.IsObject(Me.dg_ScenarioManager.DataSource) Then
+            For i As Integer = 0 To CType(Me.dg_ScenarioManager.DataSource, DataTable).Rows.Count - 1
+                Me.dg_ScenarioManager.UnSelect(i)
+            Next
+        End If
         Me.dg_ScenarioManager.DataSource = Nothing
         Me.dg_ScenarioManager.TableStyles.Clear()
         Me.dg_ScenarioManager.TableStyles.Add(tablestyle)
@@ -377,11 +383,13 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         '-------------------------------------------------------------------
         ' Set dg, remove old table styles, add new
         '-------------------------------------------------------------------
-        ' Unbound first for the same mono edit box as in dg_ScenarioManager_Create.
+        ' Unbound first for the same mono edit box as in dg_ScenarioManager_Create, and bound again
+        ' before the styles are swapped: an unbound mono grid keeps its old style (and headers)
+        ' when the new one has the same mapping name.
         dg_SA_Preview.DataSource = Nothing
+        dg_SA_Preview.DataSource = dt_Table
         dg_SA_Preview.TableStyles.Clear()
         Me.dg_SA_Preview.TableStyles.Add(tablestyle)
-        dg_SA_Preview.DataSource = dt_Table
 
 
         If dt_Table.Rows.Count > 0 Then dg_SA_Preview.CurrentRowIndex = dt_Table.Rows.Count - 1
