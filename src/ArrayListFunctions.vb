@@ -261,7 +261,7 @@ Friend NotInheritable Class ArrayListFunctions
         Dim i As Integer
         For i = i_First To i_Last
             ' Next excludes its upper bound, hence i_Last + 1, so i_Last itself can be picked.
-            i_Swap = MainModule.RandomGenerator.Next(i_First, i_Last + 1)
+            i_Swap = MainModule.RandomGenerator.Next(i, i_Last + 1)
             dbl_Swap = al_Data(i)
             dbl_Swap1 = al_Data(i_Swap)
             al_Data(i) = dbl_Swap1
