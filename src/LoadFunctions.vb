@@ -548,18 +548,21 @@ Friend NotInheritable Class LoadFunctions
     End Sub
 
     Friend Shared Sub LoadSetup_BIOLOGY(ByVal str_Path As String, ByVal ZI As ZooRiskInput)
-        Dim instream As StreamReader
+        Dim instream As StreamReader = Nothing
         Dim str_BiologyFile As String
 
         str_BiologyFile = str_Path & "BIOLOGY"
-        instream = File.OpenText(str_BiologyFile)
+        Try
+            instream = File.OpenText(str_BiologyFile)
 
-        ZI.g_dbl_ANO = CDbl(instream.ReadLine())
-        ZI.g_dbl_BSR = CDbl(instream.ReadLine())
-        instream.ReadLine()
-        ZI.g_i_FemaleRatio = CInt(instream.ReadLine())
-        ZI.g_i_YearsBetweenPairing = CInt(instream.ReadLine())
-        instream.Close()
+            ZI.g_dbl_ANO = CDbl(instream.ReadLine())
+            ZI.g_dbl_BSR = CDbl(instream.ReadLine())
+            instream.ReadLine()
+            ZI.g_i_FemaleRatio = CInt(instream.ReadLine())
+            ZI.g_i_YearsBetweenPairing = CInt(instream.ReadLine())
+        Finally
+            If GlobalFunctions.IsObject(instream) Then instream.Close()
+        End Try
 
     End Sub
 
@@ -674,15 +677,18 @@ Friend NotInheritable Class LoadFunctions
 
     Friend Shared Sub LoadSetup_RISK(ByRef i_DistinctPairs As Integer, ByRef dbl_GenerationLength As Double)
 
-        Dim instream As StreamReader
+        Dim instream As StreamReader = Nothing
         Dim str_RiskFile As String
 
         str_RiskFile = GetSetupPath() & "RISK"
-        instream = File.OpenText(str_RiskFile)
+        Try
+            instream = File.OpenText(str_RiskFile)
 
-        i_DistinctPairs = CInt(instream.ReadLine())
-        dbl_GenerationLength = CDbl(instream.ReadLine())
-        instream.Close()
+            i_DistinctPairs = CInt(instream.ReadLine())
+            dbl_GenerationLength = CDbl(instream.ReadLine())
+        Finally
+            If GlobalFunctions.IsObject(instream) Then instream.Close()
+        End Try
 
     End Sub
 
@@ -947,23 +953,25 @@ Friend NotInheritable Class LoadFunctions
     ''' 0, whereas the female loader stores the parsed Double. Entries are appended, not replaced.
     ''' </summary>
     Friend Shared Sub LoadSetup_MMDGRID(ByVal str_Path As String, ByVal ZI As ZooRiskInput)
-        Dim instream As StreamReader
+        Dim instream As StreamReader = Nothing
         Dim i_Count, i_Row As Integer
 
-        instream = File.OpenText(str_Path & "MMDGRID")
-        i_Count = CInt(instream.ReadLine())
-        For i_Row = 1 To i_Count
-            ZI.g_al_MaleQx.Add(CDbl(instream.ReadLine()))
-            instream.ReadLine()
-            If instream.ReadLine() = "YES" Then
-                ZI.g_al_MalePB.Add(1)
-            Else
-                ZI.g_al_MalePB.Add(0)
-            End If
-            instream.ReadLine()
-        Next
-
-        instream.Close()
+        Try
+            instream = File.OpenText(str_Path & "MMDGRID")
+            i_Count = CInt(instream.ReadLine())
+            For i_Row = 1 To i_Count
+                ZI.g_al_MaleQx.Add(CDbl(instream.ReadLine()))
+                instream.ReadLine()
+                If instream.ReadLine() = "YES" Then
+                    ZI.g_al_MalePB.Add(1)
+                Else
+                    ZI.g_al_MalePB.Add(0)
+                End If
+                instream.ReadLine()
+            Next
+        Finally
+            If GlobalFunctions.IsObject(instream) Then instream.Close()
+        End Try
     End Sub
 
     Friend Shared Function LoadSetup_MMDGRID_MaxAgeClass() As Integer
@@ -1007,19 +1015,21 @@ Friend NotInheritable Class LoadFunctions
     ''' non-numeric value throws here.
     ''' </summary>
     Friend Shared Sub LoadSetup_MFDGRID(ByVal str_Path As String, ByVal ZI As ZooRiskInput)
-        Dim instream As StreamReader
+        Dim instream As StreamReader = Nothing
         Dim i_Count, i_Row As Integer
 
-        instream = File.OpenText(str_Path & "MFDGRID")
-        i_Count = CInt(instream.ReadLine())
-        For i_Row = 1 To i_Count
-            ZI.g_al_FemaleQx.Add(CDbl(instream.ReadLine()))
-            instream.ReadLine()
-            ZI.g_al_FemalePB.Add(CDbl(instream.ReadLine()))
-            instream.ReadLine()
-        Next
-
-        instream.Close()
+        Try
+            instream = File.OpenText(str_Path & "MFDGRID")
+            i_Count = CInt(instream.ReadLine())
+            For i_Row = 1 To i_Count
+                ZI.g_al_FemaleQx.Add(CDbl(instream.ReadLine()))
+                instream.ReadLine()
+                ZI.g_al_FemalePB.Add(CDbl(instream.ReadLine()))
+                instream.ReadLine()
+            Next
+        Finally
+            If GlobalFunctions.IsObject(instream) Then instream.Close()
+        End Try
     End Sub
 
     Friend Shared Function LoadSetup_MFDGRID_MaxAgeClass() As Integer
@@ -1064,25 +1074,27 @@ Friend NotInheritable Class LoadFunctions
     ''' 0.2, 0.7] and upper [0.2, 0.7, 1].
     ''' </summary>
     Friend Shared Sub LoadSetup_MODGRID(ByVal str_Path As String, ByVal ZI As ZooRiskInput)
-        Dim instream As StreamReader
+        Dim instream As StreamReader = Nothing
         Dim i_Count, i_Row As Integer
         Dim dbl_ANO As Double
 
-        instream = File.OpenText(str_Path & "MODGRID")
-        i_Count = CInt(instream.ReadLine())
-        ' Both lists end up with Count entries, or with one entry each when Count is 0 or 1.
-        ' Entries are appended to whatever the lists already hold.
-        ZI.g_al_ANO_LowBound.Add(0)
-        dbl_ANO = 0
-        For i_Row = 1 To i_Count - 1
-            instream.ReadLine()
-            dbl_ANO += CDbl(instream.ReadLine())
-            ZI.g_al_ANO_LowBound.Add(dbl_ANO)
-            ZI.g_al_ANO_UpBound.Add(dbl_ANO)
-        Next
-        ZI.g_al_ANO_UpBound.Add(1)
-
-        instream.Close()
+        Try
+            instream = File.OpenText(str_Path & "MODGRID")
+            i_Count = CInt(instream.ReadLine())
+            ' Both lists end up with Count entries, or with one entry each when Count is 0 or 1.
+            ' Entries are appended to whatever the lists already hold.
+            ZI.g_al_ANO_LowBound.Add(0)
+            dbl_ANO = 0
+            For i_Row = 1 To i_Count - 1
+                instream.ReadLine()
+                dbl_ANO += CDbl(instream.ReadLine())
+                ZI.g_al_ANO_LowBound.Add(dbl_ANO)
+                ZI.g_al_ANO_UpBound.Add(dbl_ANO)
+            Next
+            ZI.g_al_ANO_UpBound.Add(1)
+        Finally
+            If GlobalFunctions.IsObject(instream) Then instream.Close()
+        End Try
     End Sub
 
     ' BSRGRID 
