@@ -30,7 +30,7 @@ Friend NotInheritable Class SaveFunctions
             For i_I = 0 To dt.Rows.Count - 1
                 For i_j = i_ColStart To i_ColEnd
                     ' DataGrid.Item takes the row first, then the column.
-                    writer.WriteLine(CStr(grid.Item(i_I, i_j)))
+                    writer.WriteLine(If(IsDBNull(grid.Item(i_I, i_j)), "", CStr(grid.Item(i_I, i_j))))
                 Next
             Next
         Finally
