@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Dim i_LargestAgeClass As Integer = Math.Max(i_LargestMaleAgeClass, i_LargestFemaleAgeClass)
 
         ch_Chart.ClearData(ClearDataFlag.Data)
-        ch_Chart.OpenData(COD.Values, 1, i_LargestAgeClass)
+        ch_Chart.OpenData(COD.Values, 2, i_LargestAgeClass + 1)
 
         ch_Chart.Series(0).Color = Color.Blue
         ch_Chart.Series(0).Legend = "Males"
