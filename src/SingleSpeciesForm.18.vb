@@ -14,6 +14,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         ch_ResultGraph.AxisY.Title.Text = ""
         ch_ResultGraph.AxisX.Title.Text = ""
         ' A new options control replaces the old one, so earlier option choices are dropped.
+        If m_GraphOptions IsNot Nothing Then m_GraphOptions.Dispose()
         m_GraphOptions = New OptionsControl(Me)
         ' Panel2 is cleared first so that it hosts only one options control.
         sc_ResultGraphs.Panel2.Controls.Clear()
@@ -76,7 +77,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         ch_ResultGraph.ToolBar = True
         ' Every recognized option adds exactly one series per scenario, so scenarios times options
         ' series are opened. For example, 2 scenarios and 3 options give 6 series. The point
-        ' count, years 0 through N, comes from the first scenario only.
+        ' count, years 0 through N, comes from the scenario with the most years.
+        For i_Scenario = 1 To (al_Scenarios.Count - 1)
+            int_NumYears = Max(int_NumYears, LoadSetup_SETTINGS_Years(CStr(al_Scenarios(i_Scenario))))
+        Next
         ch_ResultGraph.OpenData(COD.Values, (al_Scenarios.Count * al_Options.Count), int_NumYears + 1)
 
         'Establish i_Index as counting variable for series, arint_GraphScenario to store scenario information
@@ -288,6 +292,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Next i_Scenario
         'Close Data
         ch_ResultGraph.CloseData(COD.Values)
+        ' The y scale is recalculated from the new data, then fixed again for genetic-only graphs.
+        ch_ResultGraph.RecalcScale()
+        SetDecimalStyle(ch_ResultGraph, al_Options)
     End Sub
     'Fill one line series with the given data
     Private Shared Sub InputSingle(ByVal al_Data As ArrayList, ByVal ch_Chart As SoftwareFX.ChartFX.Chart, ByVal i_LineSeries As Integer)
@@ -534,13 +541,18 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Dim dt_FecStart, dt_FecEnd, dt_MortStart, dt_MortEnd, dt_Analysis As Date
 
         ' New Date throws when a part is out of range, such as month 13 or day 31 in a 30-day
-        ' month. All five dates are built before anything is appended, so invalid input adds no
-        ' partial text.
-        dt_FecStart = New Date(CastFunctions.SafeInteger(tbx_FecStartDateYear.Text), CastFunctions.SafeInteger(tbx_FecStartDateMo.Text), CastFunctions.SafeInteger(tbx_FecStartDateDay.Text))
-        dt_FecEnd = New Date(CastFunctions.SafeInteger(tbx_FecEndDateYear.Text), CastFunctions.SafeInteger(tbx_FecEndDateMo.Text), CastFunctions.SafeInteger(tbx_FecEndDateDay.Text))
-        dt_MortStart = New Date(CastFunctions.SafeInteger(tbx_MortStartDateYear.Text), CastFunctions.SafeInteger(tbx_MortStartDateMo.Text), CastFunctions.SafeInteger(tbx_MortStartDateDay.Text))
-        dt_MortEnd = New Date(CastFunctions.SafeInteger(tbx_MortEndDateYear.Text), CastFunctions.SafeInteger(tbx_MortEndDateMonth.Text), CastFunctions.SafeInteger(tbx_MortEndDateDay.Text))
-        dt_Analysis = New Date(CastFunctions.SafeInteger(tbx_AnalysisDateYear.Text), CastFunctions.SafeInteger(tbx_AnalysisDateMo.Text), CastFunctions.SafeInteger(tbx_AnalysisDateDay.Text))
+        ' month. All five dates are built before anything is appended, so invalid input is
+        ' reported and adds no partial text.
+        Try
+            dt_FecStart = New Date(CastFunctions.SafeInteger(tbx_FecStartDateYear.Text), CastFunctions.SafeInteger(tbx_FecStartDateMo.Text), CastFunctions.SafeInteger(tbx_FecStartDateDay.Text))
+            dt_FecEnd = New Date(CastFunctions.SafeInteger(tbx_FecEndDateYear.Text), CastFunctions.SafeInteger(tbx_FecEndDateMo.Text), CastFunctions.SafeInteger(tbx_FecEndDateDay.Text))
+            dt_MortStart = New Date(CastFunctions.SafeInteger(tbx_MortStartDateYear.Text), CastFunctions.SafeInteger(tbx_MortStartDateMo.Text), CastFunctions.SafeInteger(tbx_MortStartDateDay.Text))
+            dt_MortEnd = New Date(CastFunctions.SafeInteger(tbx_MortEndDateYear.Text), CastFunctions.SafeInteger(tbx_MortEndDateMonth.Text), CastFunctions.SafeInteger(tbx_MortEndDateDay.Text))
+            dt_Analysis = New Date(CastFunctions.SafeInteger(tbx_AnalysisDateYear.Text), CastFunctions.SafeInteger(tbx_AnalysisDateMo.Text), CastFunctions.SafeInteger(tbx_AnalysisDateDay.Text))
+        Catch ex As ArgumentOutOfRangeException
+            MsgExc("Studbook Extraction", "One or more of the entered dates is not valid.")
+            Exit Sub
+        End Try
 
         ' The font is set before each AppendText so the appended text takes it: a bold heading,
         ' then a regular body.

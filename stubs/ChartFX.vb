@@ -295,6 +295,12 @@ Namespace SoftwareFX.ChartFX
             Invalidate()
         End Sub
 
+        ''' <summary>Drops the y axis ends that were set, so they come from the values again.</summary>
+        Public Sub RecalcScale()
+            m_AxisY.Min = Double.NaN
+            m_AxisY.Max = Double.NaN
+        End Sub
+
         Public Sub ClearData(ByVal flags As ClearDataFlag)
             m_Series.Clear()
             m_Labels.Clear()

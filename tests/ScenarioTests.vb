@@ -72,6 +72,12 @@ Public Class ScenarioTests
         ClickTool(ssp, "ts_DataTables", "tsb_Offspring")
         Find(Of Button)(ssp, "btn_OffspringCC").PerformClick()
         ClickTool(ssp, "ts_DataEntry", "tsb_StudbookExtraction")
+        ' a month of 13 is refused before anything is appended
+        Dim tbx_Month As TextBox = Find(Of TextBox)(ssp, "tbx_FecStartDateMo")
+        Dim str_Month As String = tbx_Month.Text
+        tbx_Month.Text = "13"
+        Assert.Throws(Of InvalidOperationException)(Sub() Find(Of Button)(ssp, "btn_ExtractCC").PerformClick())
+        tbx_Month.Text = str_Month
         Find(Of Button)(ssp, "btn_ExtractCC").PerformClick()
         ClickTool(ssp, "ts_Main", "tsb_Clipboard")
         Dim str_Text As String = Find(Of RichTextBox)(ssp, "rtbx_Clipboard").Text
