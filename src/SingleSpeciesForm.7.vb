@@ -257,14 +257,14 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Dim maleTotal = CastFunctions.SafeInteger(dg_ActualBSR(bsrGrid, 1))
         Dim femaleTotal = CastFunctions.SafeInteger(dg_ActualBSR(bsrGrid, 2))
         ' With no male or female births the denominator is zero, and the ratio has no defined
-        ' value to display.
+        ' value, so N/A is shown.
         Dim BSR = maleTotal / (maleTotal + femaleTotal)
         Dim startYear = CastFunctions.SafeInteger(dg_ActualBSR(0, 0))
         Dim stopYear = CastFunctions.SafeInteger(dg_ActualBSR(bsrGrid - 1, 0))
         tbx_ActualBSR.Text = "Total Male Births: " & maleTotal & _
                 "" & ControlChars.NewLine & "Total Female Births: " & femaleTotal & _
                 "" & ControlChars.NewLine & "Year " & startYear & " to Year " & stopYear & _
-                "" & ControlChars.NewLine & "Birth Sex Ratio: " & StringFunctions.AesthicRounder(BSR)
+                "" & ControlChars.NewLine & "Birth Sex Ratio: " & If(maleTotal + femaleTotal > 0, StringFunctions.AesthicRounder(BSR), "N/A")
         'stats
         Dim expect = (maleTotal + femaleTotal) / 2
         ' The test runs only when each sex has at least 10 births. Otherwise the text box explains
@@ -636,6 +636,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 Call ExtractSaveWindow(strInfoMaster)
                 Call IProgressBar_Increment(10)
                 'open studbook windows, fec, mort, analysis
+                Dim previousSD As StudbookData = SD
                 SD = New StudbookData
                 ' SD has just been replaced with a new StudbookData, so every later step fills
                 ' this fresh object. It must not be moved after ExtractExtract.
@@ -648,9 +649,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 Call IProgressBar_Increment(10)
                 'get genetics
                 If ExtractGenetics(extractedStudbookImporter) Then
-                    ' When genetics extraction fails, SD has already been replaced but nothing has
+                    ' When genetics extraction fails, the previous SD is put back and nothing has
                     ' been saved yet. The errors are reported and the saved scenario is left as it
                     ' was.
+                    SD = previousSD
                     Call ExtractReportErrors(extractedStudbookImporter)
                     Exit Sub
                 End If
