@@ -518,7 +518,7 @@ Friend NotInheritable Class SpaceRiskForm
 
 
         'INITIALIZE INITIAL CONFIGURATION FOR LARGE STEPS
-        i_InterSpace = CInt(0.2 * i_InitialN)
+        i_InterSpace = System.Math.Max(1, CInt(0.2 * i_InitialN))
         i_N = i_InterSpace
         i_CurrentScore = i_Score
         ' Counts large steps whose score matched the current one. It is never reset, so the search
