@@ -287,22 +287,22 @@ Friend NotInheritable Class SpaceRiskForm
                 If (i_min = 0 And i_max = 0) Then
                     str_content = "Cannot be attained"
                 ElseIf i_max = 7777 Then
-                    str_content = CStr(i_min) & " - Infinity"
+                    str_content = i_min & " - Infinity"
                 ElseIf i_max > 0 And i_min > 0 And i_min = i_max Then
                     If i_column = 6 Then
-                        str_content = CStr(i_min) & " - Infinity"
+                        str_content = i_min & " - Infinity"
                     Else
                         ' Reads the next column's pair for the same population. Column 6 is
                         ' excluded above, so this never reads into the next population. If the
                         ' next category is unattainable, this range is shown as open-ended.
                         If (CInt(al_CompareMin(idx_risk + 1)) + CInt(al_CompareMax(idx_risk + 1))) = 0 Then
-                            str_content = CStr(i_min) & " - Infinity"
+                            str_content = i_min & " - Infinity"
                         Else
-                            str_content = CStr(i_min) & " - " & CStr(i_max)
+                            str_content = i_min & " - " & i_max
                         End If
                     End If
                 Else
-                    str_content = CStr(i_min) & " - " & CStr(i_max)
+                    str_content = i_min & " - " & i_max
                 End If
 
                 'determine risk level, set highlight, load information
@@ -319,7 +319,7 @@ Friend NotInheritable Class SpaceRiskForm
                     ' In column 6 only, a range whose ends differ and that does not hold the
                     ' current N is shown as "> max".
                     If i_column = 6 And i_max <> 0 And i_max <> i_min Then
-                        str_content = "> " & CStr(i_max)
+                        str_content = "> " & i_max
                     End If
                     dg_RiskReport.Item(idx_pop, i_column) = str_content
                 End If
@@ -496,7 +496,7 @@ Friend NotInheritable Class SpaceRiskForm
         Dim i_Score As Integer
         Dim i_N As Integer
         Dim i_InterSpace As Integer
-        Dim i_UpperBound As Integer
+        Dim i_SameScoreSteps As Integer
         Dim i_CurrentScore As Integer
 
         'DETERMINE INITIAL VARIABLES
@@ -524,16 +524,16 @@ Friend NotInheritable Class SpaceRiskForm
         ' Counts large steps whose score matched the current one. It is never reset, so the search
         ' ends after 25 such steps in total, not 25 in a row. A step with a higher score is
         ' neither counted nor recorded.
-        i_UpperBound = 0
+        i_SameScoreSteps = 0
 
 
         'LOOP TO DETERMINE UPPER BOUNDS (VIA LARGE STEPS)
-        Do While i_UpperBound < 25
+        Do While i_SameScoreSteps < 25
 
             i_Score = ModelRun(str_ProjectPath, i_N)
 
             If i_CurrentScore = i_Score Then
-                i_UpperBound = i_UpperBound + 1
+                i_SameScoreSteps = i_SameScoreSteps + 1
             Else
 
                 'LOOP TO DETERMINE LOWER BOUND OF INITIALIZED SCORE
@@ -626,12 +626,12 @@ Friend NotInheritable Class SpaceRiskForm
     ''' </summary>
     Private Shared Function IUCNScore_PE(ByVal SR As StochasticResults) As Integer
 
-        Dim iProb As Double = System.Math.Round(SR.g_dbl_ExtinctProportion, 4)
-        If iProb >= 0.5 Then
+        Dim dbl_Prob As Double = System.Math.Round(SR.g_dbl_ExtinctProportion, 4)
+        If dbl_Prob >= 0.5 Then
             Return 4
-        ElseIf iProb >= 0.2 Then
+        ElseIf dbl_Prob >= 0.2 Then
             Return 3
-        ElseIf iProb >= 0.1 Then
+        ElseIf dbl_Prob >= 0.1 Then
             Return 2
         Else
             Return 1
@@ -690,29 +690,23 @@ Friend NotInheritable Class SpaceRiskForm
                                 ByVal al_CompareMin As ArrayList, ByVal al_CompareMax As ArrayList)
 
         ' ModelSpaceRisk records each score once, so IndexOf gives the smallest TPS found for it.
-        ' idx_CriticalMin looks up score 1, and idx_LowRiskMin looks up score 4.
-        Dim idx_CriticalMin As Integer = al_Score.IndexOf(1)
-        Dim idx_EndangeredMin As Integer = al_Score.IndexOf(2)
-        Dim idx_VulnerableMin As Integer = al_Score.IndexOf(3)
-        Dim idx_LowRiskMin As Integer = al_Score.IndexOf(4)
+        ' idx_CriticalMin looks up score 4, and idx_LowRiskMin looks up score 1.
+        Dim idx_LowRiskMin As Integer = al_Score.IndexOf(1)
+        Dim idx_VulnerableMin As Integer = al_Score.IndexOf(2)
+        Dim idx_EndangeredMin As Integer = al_Score.IndexOf(3)
+        Dim idx_CriticalMin As Integer = al_Score.IndexOf(4)
 
-        Dim bd_CriticalMin As Integer
-        Dim bd_EndangeredMin As Integer
-        Dim bd_VulnerableMin As Integer
         Dim bd_LowRiskMin As Integer
+        Dim bd_VulnerableMin As Integer
+        Dim bd_EndangeredMin As Integer
+        Dim bd_CriticalMin As Integer
 
-        If idx_CriticalMin >= 0 Then
-            bd_CriticalMin = CInt(al_N(idx_CriticalMin))
+        If idx_LowRiskMin >= 0 Then
+            bd_LowRiskMin = CInt(al_N(idx_LowRiskMin))
         Else
             ' 777 marks a score that never appeared. 7777 below marks a range with no upper end,
             ' which is shown as "- Infinity".
-            bd_CriticalMin = 777
-        End If
-
-        If idx_EndangeredMin >= 0 Then
-            bd_EndangeredMin = CInt(al_N(idx_EndangeredMin))
-        Else
-            bd_EndangeredMin = 777
+            bd_LowRiskMin = 777
         End If
 
         If idx_VulnerableMin >= 0 Then
@@ -721,42 +715,30 @@ Friend NotInheritable Class SpaceRiskForm
             bd_VulnerableMin = 777
         End If
 
-        If idx_LowRiskMin >= 0 Then
-            bd_LowRiskMin = CInt(al_N(idx_LowRiskMin))
+        If idx_EndangeredMin >= 0 Then
+            bd_EndangeredMin = CInt(al_N(idx_EndangeredMin))
         Else
-            bd_LowRiskMin = 777
+            bd_EndangeredMin = 777
+        End If
+
+        If idx_CriticalMin >= 0 Then
+            bd_CriticalMin = CInt(al_N(idx_CriticalMin))
+        Else
+            bd_CriticalMin = 777
         End If
 
         ' Worked example: scores 4, 3, 2, 1 at N 0, 12, 25, 40 give the pairs (0, 11), (12, 24),
         ' (25, 39) and (40, 40). These are shown as 0 - 11, 12 - 24, 25 - 39 and 40 - Infinity.
-        If bd_LowRiskMin = 777 Then
+        If bd_CriticalMin = 777 Then
 
-            'LOW RISK IS NOT ATTAINABLE
+            'CRITICAL IS NOT ATTAINABLE
             al_CompareMin.Add(0)
             al_CompareMax.Add(0)
 
         Else
 
-            'LOW RISK IS ALWAYS ATTAINABLE
+            'CRITICAL IS ALWAYS ATTAINABLE
             al_CompareMin.Add(0)
-            If bd_VulnerableMin = 777 Then
-                al_CompareMax.Add(7777)
-            Else
-                al_CompareMax.Add(bd_VulnerableMin - 1)
-            End If
-
-        End If
-
-        If bd_VulnerableMin = 777 Then
-
-            'VULNERABLE IS NOT ATTAINABLE
-            al_CompareMin.Add(0)
-            al_CompareMax.Add(0)
-
-        Else
-
-            'VULNERABLE IS ALWAYS ATTAINABLE
-            al_CompareMin.Add(bd_VulnerableMin)
             If bd_EndangeredMin = 777 Then
                 al_CompareMax.Add(7777)
             Else
@@ -764,7 +746,6 @@ Friend NotInheritable Class SpaceRiskForm
             End If
 
         End If
-
 
         If bd_EndangeredMin = 777 Then
 
@@ -776,27 +757,46 @@ Friend NotInheritable Class SpaceRiskForm
 
             'ENDANGERED IS ALWAYS ATTAINABLE
             al_CompareMin.Add(bd_EndangeredMin)
-            If bd_CriticalMin = 777 Then
+            If bd_VulnerableMin = 777 Then
                 al_CompareMax.Add(7777)
             Else
-                al_CompareMax.Add(bd_CriticalMin - 1)
+                al_CompareMax.Add(bd_VulnerableMin - 1)
             End If
 
         End If
 
-        If bd_CriticalMin = 777 Then
 
-            'CRITICAL IS NOT ATTAINABLE
+        If bd_VulnerableMin = 777 Then
+
+            'VULNERABLE IS NOT ATTAINABLE
             al_CompareMin.Add(0)
             al_CompareMax.Add(0)
 
         Else
 
-            'CRITICAL IS ALWAYS LESS THAN INFINITY
-            al_CompareMin.Add(bd_CriticalMin)
+            'VULNERABLE IS ALWAYS ATTAINABLE
+            al_CompareMin.Add(bd_VulnerableMin)
+            If bd_LowRiskMin = 777 Then
+                al_CompareMax.Add(7777)
+            Else
+                al_CompareMax.Add(bd_LowRiskMin - 1)
+            End If
+
+        End If
+
+        If bd_LowRiskMin = 777 Then
+
+            'LOW RISK IS NOT ATTAINABLE
+            al_CompareMin.Add(0)
+            al_CompareMax.Add(0)
+
+        Else
+
+            'LOW RISK IS ALWAYS LESS THAN INFINITY
+            al_CompareMin.Add(bd_LowRiskMin)
             ' The score 1 pair is stored with equal ends, and dg_RiskReport_Update turns an equal
             ' pair into an open range.
-            al_CompareMax.Add(bd_CriticalMin)
+            al_CompareMax.Add(bd_LowRiskMin)
 
         End If
 
@@ -805,7 +805,7 @@ Friend NotInheritable Class SpaceRiskForm
 
 #End Region
 
-#Region " Round Two RTB Report "
+#Region " RTB Report "
 
 
     Private Sub btn_GenerateReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_GenerateReport.Click
@@ -842,9 +842,7 @@ Friend NotInheritable Class SpaceRiskForm
         rtbx_Report.AppendText("Program Leader Institution:  " & tbx_ProgramLeaderInstitution.Text & vbCrLf)
         rtbx_Report.AppendText("Program Leader Email:  " & tbx_ProgramLeaderEmail.Text & vbCrLf & vbCrLf)
 
-        Dim datestring As String = CStr(System.IO.Directory.GetLastWriteTime(CurrentProjectDirectory))
-
-        rtbx_Report.AppendText("Date Created or Last Modified:  " & datestring & vbCrLf)
+        rtbx_Report.AppendText("Date Created or Last Modified:  " & CStr(System.IO.Directory.GetLastWriteTime(CurrentProjectDirectory)) & vbCrLf)
         rtbx_Report.AppendText("Meeting Participants:  " & tbx_MeetingParticipants.Text & vbCrLf)
         rtbx_Report.AppendText("Meeting Date:  " & tbx_MeetingDate.Text & vbCrLf)
         rtbx_Report.AppendText("Meeting Location:  " & tbx_MeetingLocation.Text & vbCrLf)
@@ -1013,7 +1011,7 @@ Friend NotInheritable Class SpaceRiskForm
         ' Tag is cleared before the step so the text drawn on that value change is blank. Stepping
         ' first makes Value change at least once, even if it was already 0.
         pbar_Main.Tag = Nothing
-        DirectCast(Me, IProgressBar).Increment()
+        IProgressBar_Increment()
         pbar_Main.Value = 0
     End Sub
 
