@@ -1,4 +1,4 @@
-''' <summary>Jobs 9-13: notes, living population, data tables, model parameters, File and Help.</summary>
+''' <summary>Notes, living population, data tables, model parameters, File and Help.</summary>
 Public Class DataEntryTests
     Implements IDisposable
 

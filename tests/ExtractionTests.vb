@@ -1,4 +1,4 @@
-''' <summary>Job 8: studbook extraction from the test studbook (tests/data) through the project form.</summary>
+''' <summary>Studbook extraction from the test studbook (tests/data) through the project form.</summary>
 Public Class ExtractionTests
     Implements IDisposable
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 14-21: the model runs on the Run page and their results pages, on the extracted test
+''' The model runs on the Run page and their results pages, on the extracted test
 ''' studbook with a short model (10 years, 5 iterations).
 ''' </summary>
 Public Class RunTests

@@ -1,4 +1,4 @@
-''' <summary>Jobs 22-24: the clipboard page, the scenario manager and the sensitivity analysis.</summary>
+''' <summary>The clipboard page, the scenario manager and the sensitivity analysis.</summary>
 Public Class ScenarioTests
     Implements IDisposable
 

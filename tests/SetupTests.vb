@@ -1,4 +1,4 @@
-''' <summary>Jobs 3-6: the setup screen's project lists, refusals, and the space and risk projects it makes.</summary>
+''' <summary>The setup screen's project lists, refusals, and the space and risk projects it makes.</summary>
 Public Class SetupTests
     Implements IDisposable
 

@@ -1,4 +1,4 @@
-''' <summary>Jobs 25-27: a space and risk project run, reopened, reported and saved through its form.</summary>
+''' <summary>A space and risk project run, reopened, reported and saved through its form.</summary>
 Public Class SpaceRiskTests
     Implements IDisposable
 

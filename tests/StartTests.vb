@@ -1,4 +1,4 @@
-''' <summary>Jobs 1-7: the start, the setup screen and the project forms it opens.</summary>
+''' <summary>The start, the setup screen and the project forms it opens.</summary>
 Public Class StartTests
     Implements IDisposable
 
