@@ -16,9 +16,8 @@ Namespace SoftwareFX.ChartFX
     End Enum
 
     ''' <summary>
-    ''' ClearData flags. Each of them, and &amp;H4000000 (AllData) that the modelers pass as a
-    ''' number, leaves the chart empty: no series, values or point labels. Axes, titles and the
-    ''' other settings stay.
+    ''' ClearData flags. Each of them leaves the chart empty: no series, values or point labels.
+    ''' Axes, titles and the other settings stay.
     ''' </summary>
     <Flags()> Public Enum ClearDataFlag
         Data = 1
@@ -461,10 +460,10 @@ Namespace SoftwareFX.ChartFX
             Using b As New SolidBrush(BackColor)
                 g.FillRectangle(b, area)
             End Using
-            Dim i_Text As Integer = Font.Height
-            Dim i_Legend As Integer = If(m_SerLegBox, m_LegendBox.Width + 10, 0)
-            Dim plot As New Rectangle(area.X + 3 * i_Text + 40, area.Y + i_Text, _
-                                      area.Width - 3 * i_Text - 55 - i_Legend, area.Height - 4 * i_Text - 10)
+            Dim i_TextHeight As Integer = Font.Height
+            Dim i_LegendWidth As Integer = If(m_SerLegBox, m_LegendBox.Width + 10, 0)
+            Dim plot As New Rectangle(area.X + 3 * i_TextHeight + 40, area.Y + i_TextHeight, _
+                                      area.Width - 3 * i_TextHeight - 55 - i_LegendWidth, area.Height - 4 * i_TextHeight - 10)
             If plot.Width < 10 OrElse plot.Height < 10 Then Return
 
             '*** Axis ranges: x over the point indexes, y over the values written
@@ -521,7 +520,7 @@ Namespace SoftwareFX.ChartFX
             '*** Axis titles
             If m_AxisX.Title.Text <> "" Then
                 Dim sz As SizeF = g.MeasureString(m_AxisX.Title.Text, Font)
-                g.DrawString(m_AxisX.Title.Text, Font, Brushes.Black, plot.Left + (plot.Width - sz.Width) / 2, plot.Bottom + i_Text + 10)
+                g.DrawString(m_AxisX.Title.Text, Font, Brushes.Black, plot.Left + (plot.Width - sz.Width) / 2, plot.Bottom + i_TextHeight + 10)
             End If
             If m_AxisY.Title.Text <> "" Then
                 Dim sz As SizeF = g.MeasureString(m_AxisY.Title.Text, Font)
@@ -554,7 +553,7 @@ Namespace SoftwareFX.ChartFX
                             If Double.IsNaN(s.Values(i)) Then Continue For
                             Dim px As Single = toX(i), py As Single = toY(s.Values(i))
                             If s.MarkerShape <> 0 Then g.FillRectangle(b, px - 2, py - 2, 5, 5)
-                            If m_PointLabels Then g.DrawString(CStr(s.Values(i)), Font, Brushes.Black, px + 2, py - i_Text - 2)
+                            If m_PointLabels Then g.DrawString(CStr(s.Values(i)), Font, Brushes.Black, px + 2, py - i_TextHeight - 2)
                         Next
                     End Using
                 End If
@@ -563,16 +562,16 @@ Namespace SoftwareFX.ChartFX
 
             '*** Legend box: a line in each series' colour and its text
             If m_SerLegBox Then
-                Dim box As New Rectangle(plot.Right + 10, plot.Top, m_LegendBox.Width, Math.Min(plot.Height, m_Series.Count * (i_Text + 4) + 6))
+                Dim box As New Rectangle(plot.Right + 10, plot.Top, m_LegendBox.Width, Math.Min(plot.Height, m_Series.Count * (i_TextHeight + 4) + 6))
                 g.DrawRectangle(Pens.Black, box)
                 For i As Integer = 0 To m_Series.Count - 1
-                    Dim y As Integer = box.Top + 4 + i * (i_Text + 4)
-                    If y + i_Text > box.Bottom Then Exit For
+                    Dim y As Integer = box.Top + 4 + i * (i_TextHeight + 4)
+                    If y + i_TextHeight > box.Bottom Then Exit For
                     Using p As New Pen(m_Series(i).Color, 2)
                         p.DashStyle = m_Series(i).LineStyle
-                        g.DrawLine(p, box.Left + 4, y + i_Text \ 2, box.Left + 24, y + i_Text \ 2)
+                        g.DrawLine(p, box.Left + 4, y + i_TextHeight \ 2, box.Left + 24, y + i_TextHeight \ 2)
                     End Using
-                    g.DrawString(m_Series(i).Legend, Font, Brushes.Black, New RectangleF(box.Left + 28, y, box.Width - 30, i_Text + 2))
+                    g.DrawString(m_Series(i).Legend, Font, Brushes.Black, New RectangleF(box.Left + 28, y, box.Width - 30, i_TextHeight + 2))
                 Next
             End If
         End Sub
