@@ -77,24 +77,24 @@ Friend NotInheritable Class LoadFunctions
 
         ArrayListFunctions.Reset(al_ArrayList)
         Dim instream As StreamReader = Nothing
-        Dim strTEMP As String
+        Dim str_Line As String
 
         Try
             instream = File.OpenText(str_FullPath)
             While instream.Peek() <> -1
-                strTEMP = instream.ReadLine()
+                str_Line = instream.ReadLine()
                 If str_DataType = "STR" Then
-                    al_ArrayList.Add(strTEMP)
+                    al_ArrayList.Add(str_Line)
                 Else
                     ' Exit Sub inside Try still runs the Finally, so the stream is closed.
-                    If strTEMP = "" Then Exit Sub
+                    If str_Line = "" Then Exit Sub
                     Select Case str_DataType
                         Case "INT"
-                            al_ArrayList.Add(CInt(strTEMP))
+                            al_ArrayList.Add(CInt(str_Line))
                         Case "DBL"
-                            al_ArrayList.Add(CDbl(strTEMP))
+                            al_ArrayList.Add(CDbl(str_Line))
                         Case "DTE"
-                            al_ArrayList.Add(CDate(strTEMP))
+                            al_ArrayList.Add(CDate(str_Line))
                         Case Else
                             Throw New InvalidOperationException
                     End Select
@@ -151,7 +151,7 @@ Friend NotInheritable Class LoadFunctions
         ' some setup strings.
 
         Dim instream As StreamReader = Nothing
-        Dim str_Load, strTEMP As String
+        Dim str_Load, str_Line As String
         Dim b_First As Boolean
 
         str_Load = vbNullString
@@ -159,14 +159,14 @@ Friend NotInheritable Class LoadFunctions
         Try
             instream = File.OpenText(str_FullPath)
             While instream.Peek() <> -1
-                strTEMP = instream.ReadLine()
+                str_Line = instream.ReadLine()
                 ' The flag keeps a separator from being put in front of the first line.
                 If b_First Then
-                    str_Load = strTEMP
+                    str_Load = str_Line
                     b_First = False
                 Else
                     str_Load &= vbNewLine
-                    str_Load &= strTEMP
+                    str_Load &= str_Line
                 End If
             End While
 
@@ -733,7 +733,7 @@ Friend NotInheritable Class LoadFunctions
         Dim str_TargetPopSize, str_TPSHard, str_TPSYears, str_TPSBirths As String
         Dim str_Years, str_Births As String
         Dim al_ModelTPS As ArrayList
-        Dim flt_Factor As Double
+        Dim dbl_Factor As Double
         Dim dbl_TPSValue As Double
         Dim i_TargetPopSize, i_Year, i_TPSYears As Integer
 
@@ -780,15 +780,15 @@ Friend NotInheritable Class LoadFunctions
                     ' The value produced is initial + (tps - initial)/(years to reach TPS)*year,
                     ' which increases from year 0 by the change in TPS divided by the years to reach TPS.
 
-                    flt_Factor = i_TargetPopSize - i_InitialN
+                    dbl_Factor = i_TargetPopSize - i_InitialN
                     ' The division is reached only when 0 <= i_Year < i_TPSYears, so the divisor
                     ' is always positive here. A value of 0 or less sends every year to the branch
                     ' above. Example: initial 20, target 50 and 10 years give a factor of 3, so
                     ' year 4 is 32 and year 10 onward is 50. The result stays a Double, so initial
                     ' 10, target 15 and 2 years give 12.5 at year 1. A target below the initial
                     ' size gives a falling line.
-                    flt_Factor /= i_TPSYears
-                    dbl_TPSValue = (flt_Factor * i_Year) + i_InitialN
+                    dbl_Factor /= i_TPSYears
+                    dbl_TPSValue = (dbl_Factor * i_Year) + i_InitialN
                 End If
             End If
 

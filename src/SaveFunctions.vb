@@ -22,15 +22,15 @@ Friend NotInheritable Class SaveFunctions
         Dim writer As StreamWriter = Nothing
         Try
             writer = File.AppendText(str_FullPath)
-            Dim i_I As Integer
-            Dim i_j As Integer
+            Dim i_Row As Integer
+            Dim i_Col As Integer
             ' The row count comes from the bound DataTable, not from the rows the grid displays.
             Dim dt As DataTable = CType(grid.DataSource, DataTable)
             writer.WriteLine(CStr(dt.Rows.Count))
-            For i_I = 0 To dt.Rows.Count - 1
-                For i_j = i_ColStart To i_ColEnd
+            For i_Row = 0 To dt.Rows.Count - 1
+                For i_Col = i_ColStart To i_ColEnd
                     ' DataGrid.Item takes the row first, then the column.
-                    writer.WriteLine(If(IsDBNull(grid.Item(i_I, i_j)), "", CStr(grid.Item(i_I, i_j))))
+                    writer.WriteLine(If(IsDBNull(grid.Item(i_Row, i_Col)), "", CStr(grid.Item(i_Row, i_Col))))
                 Next
             Next
         Finally
@@ -49,14 +49,14 @@ Friend NotInheritable Class SaveFunctions
         Dim writer As StreamWriter = Nothing
         Try
             writer = File.AppendText(str_FullPath)
-            Dim i_I As Integer
-            For i_I = 0 To al_ArrayList.Count - 1
-                If TypeOf al_ArrayList.Item(i_I) Is DateTime Then
+            Dim i_Index As Integer
+            For i_Index = 0 To al_ArrayList.Count - 1
+                If TypeOf al_ArrayList.Item(i_Index) Is DateTime Then
                     ' DateTime values use the "d" short date pattern of the current culture. Every
                     ' other element is written through its own ToString.
-                    writer.WriteLine(CDate(al_ArrayList.Item(i_I)).ToString("d"))
+                    writer.WriteLine(CDate(al_ArrayList.Item(i_Index)).ToString("d"))
                 Else
-                    writer.WriteLine(al_ArrayList.Item(i_I))
+                    writer.WriteLine(al_ArrayList.Item(i_Index))
                 End If
             Next
         Finally
@@ -666,7 +666,7 @@ Friend NotInheritable Class SaveFunctions
     ''' The suffix becomes part of the file name. Example: suffix 3 gives RISK3.
     ''' </summary>
     Friend Shared Sub SaveRisk_RISK(ByVal i_Suffix As Integer, ByVal str_RiskString As String)
-        Dim str_FullPath As String = GetRiskPath() & "RISK" & CStr(i_Suffix)
+        Dim str_FullPath As String = GetRiskPath() & "RISK" & i_Suffix
         SaveString(str_RiskString, str_FullPath)
     End Sub
     Friend Shared Sub SaveRisk_RISKSCORES(ByVal dg_RiskResults As DataGrid)
@@ -678,7 +678,7 @@ Friend NotInheritable Class SaveFunctions
     Friend Shared Sub SaveResilience_RESILIENCE(ByVal i_Suffix As Integer, ByVal dg_ResilienceResults As DataGrid)
         ' The value comes from grid row 0, and i_Suffix serves both as the column index and as the
         ' file-name suffix. Example: suffix 2 reads column 2 and writes RESILIENCE2.
-        SaveString(SafeString(dg_ResilienceResults.Item(0, i_Suffix)), GetResiliencePath() & "RESILIENCE" & CStr(i_Suffix))
+        SaveString(SafeString(dg_ResilienceResults.Item(0, i_Suffix)), GetResiliencePath() & "RESILIENCE" & i_Suffix)
     End Sub
 #End Region
 #Region "SRAP"

@@ -92,17 +92,17 @@ Partial Friend NotInheritable Class SetupForm
         'from a given directory (eg ProgData/SingleSpeciesProjects/)
         'get all project names, creation dates, modification dates and project descriptions
 
-        Dim di As String
+        Dim str_Dir As String
 
         'populate item object for each directory
-        For Each di In Directory.GetDirectories(str_Directory)
+        For Each str_Dir In Directory.GetDirectories(str_Directory)
             ' Path.GetFileName returns the last folder name, e.g.
             ' "...\SingleSpeciesProjects\Lions" gives "Lions".
-            al_Names.Add(Path.GetFileName(di))
-            al_Created.Add(Directory.GetCreationTime(di))
-            al_Modified.Add(Directory.GetLastWriteTime(di))
+            al_Names.Add(Path.GetFileName(str_Dir))
+            al_Created.Add(Directory.GetCreationTime(str_Dir))
+            al_Modified.Add(Directory.GetLastWriteTime(str_Dir))
             ' The project path is passed with a trailing backslash.
-            al_Descriptions.Add(LoadFunctions.Load_PROD(di & "\"))
+            al_Descriptions.Add(LoadFunctions.Load_PROD(str_Dir & "\"))
         Next
 
     End Sub
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class SetupForm
         Dim newProjectDirectory As String
         Dim srf As SpaceRiskForm
         Dim i As Integer
-        Dim aPROJECTS As ArrayList
+        Dim al_Projects As ArrayList
 
         'check if project name is empty or invalid before proceeding
 
@@ -486,16 +486,16 @@ Partial Friend NotInheritable Class SetupForm
 
         ' Project names are stored in the current order of the loaded list, which reflects any
         ' column sort the user applied.
-        aPROJECTS = New ArrayList
+        al_Projects = New ArrayList
         For i = 0 To lvw_SRAPCreateLoaded.Items.Count - 1
-            aPROJECTS.Add(lvw_SRAPCreateLoaded.Items(i).Text)
+            al_Projects.Add(lvw_SRAPCreateLoaded.Items(i).Text)
         Next
 
         ' No path is passed to these saves, so they depend on CurrentProjectDirectory having been
         ' set above.
         SaveFunctions.Save_PROD(newProjectDescription)
         SaveFunctions.SaveSRAP_ITERATIONS("")
-        SaveFunctions.SaveSRAP_PROJECTS(aPROJECTS)
+        SaveFunctions.SaveSRAP_PROJECTS(al_Projects)
 
         'create and show main space and risk project form
         srf = New SpaceRiskForm(newProjectName)
