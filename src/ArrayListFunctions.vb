@@ -55,13 +55,13 @@ Friend NotInheritable Class ArrayListFunctions
     ''' </summary>
     Friend Shared Function Median(ByVal al_Data As ArrayList) As Double
         If al_Data.Count = 0 Then Return (0)
-        Dim i_LastIndex As Integer
+        Dim i_MiddleIndex As Integer
         Dim i_Leftover As Integer = 0
-        i_LastIndex = System.Math.DivRem(al_Data.Count, 2, i_Leftover)
+        i_MiddleIndex = System.Math.DivRem(al_Data.Count, 2, i_Leftover)
         If (i_Leftover = 0) Then
-            Return ((CDbl(al_Data(i_LastIndex - 1)) + CDbl(al_Data(i_LastIndex))) / 2)
+            Return ((CDbl(al_Data(i_MiddleIndex - 1)) + CDbl(al_Data(i_MiddleIndex))) / 2)
         Else
-            Return (CDbl(al_Data(i_LastIndex)))
+            Return (CDbl(al_Data(i_MiddleIndex)))
         End If
     End Function
 
@@ -257,15 +257,14 @@ Friend NotInheritable Class ArrayListFunctions
     Private Shared Sub Scramble(ByVal i_First As Integer, ByVal i_Last As Integer, _
             ByVal al_Data As ArrayList)
         Dim i_Swap As Integer
-        Dim dbl_Swap As Object, dbl_Swap1 As Object
+        Dim obj_Swap As Object
         Dim i As Integer
         For i = i_First To i_Last
             ' Next excludes its upper bound, hence i_Last + 1, so i_Last itself can be picked.
             i_Swap = MainModule.RandomGenerator.Next(i, i_Last + 1)
-            dbl_Swap = al_Data(i)
-            dbl_Swap1 = al_Data(i_Swap)
-            al_Data(i) = dbl_Swap1
-            al_Data(i_Swap) = dbl_Swap
+            obj_Swap = al_Data(i)
+            al_Data(i) = al_Data(i_Swap)
+            al_Data(i_Swap) = obj_Swap
         Next
         Return
 

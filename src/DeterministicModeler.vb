@@ -66,8 +66,7 @@ Friend NotInheritable Class DeterministicModeler
             DetBirth(i)
             DetDeath(i, i_MaleInfantN, i_FemaleInfantN)
             DetGrowth()
-            Dim dbl_Collector As Double = DetEndOfTheYearCollector(i)
-            GraphDeterministic(i, dbl_Collector, ch_Run)
+            GraphDeterministic(i, DetEndOfTheYearCollector(i), ch_Run)
             bar.Increment()
         Next i
     End Sub
@@ -161,7 +160,7 @@ Friend NotInheritable Class DeterministicModeler
         Dim dbl_NI As Double = dbl_NIM + dbl_NIF
 
         'Cap this number by the deterministic TPS.
-        If ZI.g_i_TPSBirths >= 0 Then dbl_NI = Math.Min(dbl_NI, CDbl(ZI.g_i_TPSBirths))
+        If ZI.g_i_TPSBirths >= 0 Then dbl_NI = Math.Min(dbl_NI, ZI.g_i_TPSBirths)
 
         'Given the total number need to know how many pairs we would need to have that number of offpring and return it.
         Dim dbl_NP As Double = dbl_NI / ZI.g_dbl_ANO

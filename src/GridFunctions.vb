@@ -6,10 +6,10 @@ Friend NotInheritable Class GridFunctions
     ''' </summary>
     Friend Shared Sub Copy(ByVal i_ColStart As Integer, ByVal i_ColEnd As Integer, _
             ByVal dg_Origin As DataGrid, ByVal dg_Destination As DataGrid)
-        Dim dt_ResultsTable As DataTable = CType(dg_Origin.DataSource, DataTable)
-        Dim dt_GridDataTable As DataTable = CType(dg_Destination.DataSource, DataTable)
-        Dim i_Rows As Integer = dt_ResultsTable.Rows.Count - 1
-        Dim i_MaxRows As Integer = dt_GridDataTable.Rows.Count - 1
+        Dim dt_Origin As DataTable = CType(dg_Origin.DataSource, DataTable)
+        Dim dt_Destination As DataTable = CType(dg_Destination.DataSource, DataTable)
+        Dim i_Rows As Integer = dt_Origin.Rows.Count - 1
+        Dim i_MaxRows As Integer = dt_Destination.Rows.Count - 1
         Dim i As Integer, j As Integer
         For i = 0 To i_MaxRows
             For j = i_ColStart To i_ColEnd

@@ -21,7 +21,7 @@ Friend NotInheritable Class MasterReader
         ' errors are not caught here.
         Try
 
-            ' Create connection to the studbook MDB file
+            ' Create connection to the studbook dBASE file
             odbc_Connection = OdbcFunctions.CreateConnection(System.IO.Path.GetDirectoryName(str_FullPath), System.IO.Path.GetFileName(str_FullPath))
             ' Create a command to query the studbook
             odbc_Command = New System.Data.Odbc.OdbcCommand("SELECT * FROM MASTER ORDER BY BDATE", odbc_Connection)
@@ -173,7 +173,7 @@ Friend NotInheritable Class MasterReader
 
         Try
 
-            ' Create connection to the studbook MDB file
+            ' Create connection to the studbook dBASE file
             odbc_Connection = OdbcFunctions.CreateConnection(System.IO.Path.GetDirectoryName(str_FullPath), System.IO.Path.GetFileName(str_FullPath))
             ' Create a command to query the studbook
             odbc_Command = New System.Data.Odbc.OdbcCommand("SELECT * FROM MASTER ORDER BY SIRE_ID, BDATE", odbc_Connection)
@@ -207,7 +207,7 @@ Friend NotInheritable Class MasterReader
 
         Try
 
-            ' Create connection to the studbook MDB file
+            ' Create connection to the studbook dBASE file
             odbc_Connection = OdbcFunctions.CreateConnection(System.IO.Path.GetDirectoryName(str_FullPath), System.IO.Path.GetFileName(str_FullPath))
             ' Create a command to query the studbook
             odbc_Command = New System.Data.Odbc.OdbcCommand("SELECT * FROM MASTER ORDER BY DAM_ID, BDATE", odbc_Connection)

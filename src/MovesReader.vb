@@ -21,7 +21,7 @@ Friend NotInheritable Class MovesReader
         ' a successful read.
         Try
 
-            ' Create connection to the studbook MDB file
+            ' Create connection to the studbook dBASE file
             odbc_Connection = OdbcFunctions.CreateConnection(System.IO.Path.GetDirectoryName(str_FullPath), System.IO.Path.GetFileName(str_FullPath))
             ' Create a command to query the studbook
             odbc_Command = New System.Data.Odbc.OdbcCommand("SELECT * FROM MOVES", odbc_Connection)
@@ -133,24 +133,24 @@ Friend NotInheritable Class MovesReader
 
     ''' <summary>
     ''' Makes each ID's rows contiguous while keeping the order in which IDs first appear and the
-    ''' row order within each ID. Note that str_PrevID holds row i and str_TeethID holds row i - 1.
+    ''' row order within each ID.
     ''' For example, IDs A,B,A become A,A,B: at i = 2, A's run ends at index 0, so row 2 moves to
     ''' index 1.
     ''' </summary>
     Private Shared Sub SortByID(ByVal SI As StudbookImporter)
 
-        Dim str_TeethID, str_PrevID As String
+        Dim str_PreviousID, str_CurrentID As String
         Dim i_Move_index, j_Move_index As Integer
         ' Sort the transfers by ID number
         For i As Integer = 1 To SI.g_al_TransferIdList.Count - 1
             ' As we loop through the list, compare the current item with the previous item
-            str_TeethID = CStr(SI.g_al_TransferIdList(i - 1))
-            str_PrevID = CStr(SI.g_al_TransferIdList(i))
+            str_PreviousID = CStr(SI.g_al_TransferIdList(i - 1))
+            str_CurrentID = CStr(SI.g_al_TransferIdList(i))
 
             ' If the IDs are different...
-            If Not str_TeethID = str_PrevID Then
+            If Not str_PreviousID = str_CurrentID Then
                 ' find the index with the current movement ID in the whole list of movement IDs
-                i_Move_index = SI.g_al_TransferIdList.IndexOf(str_PrevID)
+                i_Move_index = SI.g_al_TransferIdList.IndexOf(str_CurrentID)
 
                 ' if the index of the animal in the moves file is < the current count
                 If i_Move_index < i Then
@@ -160,7 +160,7 @@ Friend NotInheritable Class MovesReader
                     For j As Integer = (i_Move_index + 1) To i - 1
                         ' while the ID of animal in the moves file is not equal to the next in the moves file
                         ' then find the index of the last occurence - this could be up to the next ID in the moves list
-                        If Not CStr(SI.g_al_TransferIdList(j)) = str_PrevID Then Exit For
+                        If Not CStr(SI.g_al_TransferIdList(j)) = str_CurrentID Then Exit For
                         j_Move_index = j
                     Next
                     ' Remove and insert the group of the current move ID n the array list
@@ -209,11 +209,11 @@ Friend NotInheritable Class MovesReader
         i_ID_index = 0
 
         Do While i_ID_index < SI.g_al_TransferIdList.Count
-            Dim str_TeethID As String
+            Dim str_CurrentID As String
             Dim i_First_Index, i_Last_Index As Integer
-            str_TeethID = CStr(SI.g_al_TransferIdList(i_ID_index))
+            str_CurrentID = CStr(SI.g_al_TransferIdList(i_ID_index))
             i_First_Index = i_ID_index
-            i_Last_Index = SI.g_al_TransferIdList.LastIndexOf(str_TeethID)
+            i_Last_Index = SI.g_al_TransferIdList.LastIndexOf(str_CurrentID)
             ArrayListFunctions.SortByDate(i_First_Index, i_Last_Index, _
               SI.g_al_TransDateList, _
               SI.g_al_TransferIdList, _
@@ -233,7 +233,7 @@ Friend NotInheritable Class MovesReader
     ''' AB row moves up at most one place.
     ''' </summary>
     Private Shared Sub SortyByTranCode(ByVal SI As StudbookImporter)
-        Dim str_TeethID, str_PrevID, str_PrevCode, str_CurrentTranCode As String
+        Dim str_CurrentID, str_PrevID, str_PrevCode, str_CurrentTranCode As String
         Dim dt_PrevDate, dt_CurrentDate As Date
         For i As Integer = 1 To SI.g_al_TransferIdList.Count - 1
             ' As we loop through the list, compare the current item with the previous item
@@ -241,8 +241,8 @@ Friend NotInheritable Class MovesReader
             ' Then if the first is barcode change and the second is not, or if the first is a trapped / seen / observed and the second is an acquisition
             ' Then swap the two moves
             str_PrevID = CStr(SI.g_al_TransferIdList(i - 1))
-            str_TeethID = CStr(SI.g_al_TransferIdList(i))
-            If str_TeethID = str_PrevID Then
+            str_CurrentID = CStr(SI.g_al_TransferIdList(i))
+            If str_CurrentID = str_PrevID Then
                 dt_PrevDate = CDate(SI.g_al_TransDateList(i - 1))
                 dt_CurrentDate = CDate(SI.g_al_TransDateList(i))
                 ' Dates must match exactly, including any time of day.

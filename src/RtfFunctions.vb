@@ -48,7 +48,7 @@ Friend NotInheritable Class RtfFunctions
 	Friend Shared Function GetHeaders(ByVal grid As DataGrid, ByVal i_SkipCol As Integer) As String()
 		Dim mycols As Integer
 		Dim ictr As Integer
-		Dim i_Row2 As Integer
+		Dim i_Col2 As Integer
 		Dim GridTStyle As DataGridTableStyle
 		Dim dt As DataTable
 
@@ -60,16 +60,16 @@ Friend NotInheritable Class RtfFunctions
 		Else
 			mycols = dt.Columns.Count - 1
 		End If
-		Dim i_Ary(mycols - 1) As String
-		i_Row2 = 0
+		Dim a_Headers(mycols - 1) As String
+		i_Col2 = 0
 		For ictr = 0 To dt.Columns.Count - 1
 			If ictr <> i_SkipCol Then
-				i_Ary(i_Row2) = GridTStyle.GridColumnStyles(ictr).HeaderText
-				i_Row2 = i_Row2 + 1
+				a_Headers(i_Col2) = GridTStyle.GridColumnStyles(ictr).HeaderText
+				i_Col2 = i_Col2 + 1
 			End If
 		Next
 
-		Return i_Ary
+		Return a_Headers
 	End Function
 
 	''' <summary>
@@ -80,7 +80,6 @@ Friend NotInheritable Class RtfFunctions
 		Dim ictr As Integer
 		Dim j_Col As Integer
 		Dim K_Row As Integer
-		Dim samt As String
 		Dim dt As DataTable
 
 		dt = DirectCast(grid.DataSource, DataTable)
@@ -90,20 +89,19 @@ Friend NotInheritable Class RtfFunctions
 		Else
 			mycols = dt.Columns.Count - 1
 		End If
-		Dim i_Ary(dt.Rows.Count - 1, mycols - 1) As String
+		Dim a_Values(dt.Rows.Count - 1, mycols - 1) As String
 
 		For K_Row = 0 To dt.Rows.Count - 1
 			j_Col = 0
 			For ictr = 0 To dt.Columns.Count - 1
 				If ictr <> i_SkipCol Then
-					samt = CStr(dt.Rows(K_Row).Item(ictr))
-					i_Ary(K_Row, j_Col) = samt
+					a_Values(K_Row, j_Col) = CStr(dt.Rows(K_Row).Item(ictr))
 					j_Col = j_Col + 1
 				End If
 			Next
 		Next
 
-		Return i_Ary
+		Return a_Values
 	End Function
 
 	Friend Shared Function GridToRtf(ByVal grid As DataGrid) As String

@@ -36,8 +36,7 @@ Friend NotInheritable Class StDevFunctions
             'return the St. Dev for that collection of items
             Dim dbl_Mean As Double = al_Mean(i_Year)
             Dim al_Values As ArrayList = StDevGetValues(i_Year, a_Raw, a_SurvivingPops)
-            Dim dbl_StdDev As Double = SharedStDev(0, dbl_Mean, al_Values)
-            al_Result.Add(dbl_StdDev)
+            al_Result.Add(SharedStDev(0, dbl_Mean, al_Values))
         Next
         Return al_Result
     End Function

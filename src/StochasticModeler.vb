@@ -97,7 +97,7 @@ Friend NotInheritable Class StochasticModeler
         MyBase.new(input)
 
         'CREATE THE INITIAL ARRAYLISTS
-        Dim i_PopCounter As Integer
+        Dim i_GeneticIndex As Integer
         Dim i_SD_PopCounter As Integer
         Dim i_AgeClass As Integer
         ' Each sex's age-class list must stay grouped by age. The pyramid count and import
@@ -105,9 +105,9 @@ Friend NotInheritable Class StochasticModeler
         For i_SD_PopCounter = SD.g_al_AtRiskMaleIds.Count - 1 To 0 Step -1
             Dim str_ID As String = SD.g_al_AtRiskMaleIds(i_SD_PopCounter)
             i_AgeClass = SD.g_al_AtRiskMaleAge(i_SD_PopCounter)
-            i_PopCounter = SD.g_al_GeneticIDList.IndexOf(str_ID)
-            Dim str_Sire As String = SD.g_al_GeneticSireIdList(i_PopCounter)
-            Dim str_Dam As String = SD.g_al_GeneticDamIdList(i_PopCounter)
+            i_GeneticIndex = SD.g_al_GeneticIDList.IndexOf(str_ID)
+            Dim str_Sire As String = SD.g_al_GeneticSireIdList(i_GeneticIndex)
+            Dim str_Dam As String = SD.g_al_GeneticDamIdList(i_GeneticIndex)
 
             Me.g_al_MaleIdList.Add(str_ID)
             Me.g_al_MaleSire.Add(str_Sire)
@@ -126,9 +126,9 @@ Friend NotInheritable Class StochasticModeler
         For i_SD_PopCounter = SD.g_al_AtRiskFemaleIds.Count - 1 To 0 Step -1
             Dim str_ID As String = SD.g_al_AtRiskFemaleIds(i_SD_PopCounter)
             i_AgeClass = SD.g_al_AtRiskFemaleAge(i_SD_PopCounter)
-            i_PopCounter = SD.g_al_GeneticIDList.IndexOf(str_ID)
-            Dim str_Sire As String = SD.g_al_GeneticSireIdList(i_PopCounter)
-            Dim str_Dam As String = SD.g_al_GeneticDamIdList(i_PopCounter)
+            i_GeneticIndex = SD.g_al_GeneticIDList.IndexOf(str_ID)
+            Dim str_Sire As String = SD.g_al_GeneticSireIdList(i_GeneticIndex)
+            Dim str_Dam As String = SD.g_al_GeneticDamIdList(i_GeneticIndex)
 
             Me.g_al_FemaleIdList.Add(str_ID)
             Me.g_al_FemaleSire.Add(str_Sire)
@@ -382,10 +382,8 @@ Friend NotInheritable Class StochasticModeler
         Dim dbl_GD As Double = 0
         If Me.g_al_MaleIdList.Count + Me.g_al_FemaleIdList.Count = 0 Then
         Else
-            Dim dbl_MK As Double
-            dbl_MK = SD.CalculatePopMK()
             ' GD is 1 minus the population MK, and an empty population records 0.
-            dbl_GD = 1 - dbl_MK
+            dbl_GD = SD.CalculatePopGD()
         End If
 
         Me.SR.g_a_RawGD(i_Iteration, i_Year) = dbl_GD
@@ -544,24 +542,24 @@ Friend NotInheritable Class StochasticModeler
         Dim al_MeanArray As New ArrayList
         ArrayListFunctions.Initialize(Me.g_i_ModelYears + 1, al_MeanArray)
 
-        Dim i_PequivalentBeginningPop As Integer = Me.g_i_ModelIterations
+        Dim i_RunsAliveAtYearStart As Integer = Me.g_i_ModelIterations
         For i_Year As Integer = 0 To Me.g_i_ModelYears
-            Dim i_MortalityIncidents As Double = 0
+            Dim dbl_MortalityIncidents As Double = 0
             For i_Iteration As Integer = 1 To Me.g_i_ModelIterations
-                i_MortalityIncidents += a_Raw(i_Iteration, i_Year)
+                dbl_MortalityIncidents += a_Raw(i_Iteration, i_Year)
             Next
 
             ' The divisor is the number of runs that still had this sex at the end of the previous
             ' year, so deaths are averaged over runs alive at the start of the year. Year 0 uses
             ' the iteration count.
-            If i_PequivalentBeginningPop = 0 Then
-                DebugAssert(i_MortalityIncidents = 0)
+            If i_RunsAliveAtYearStart = 0 Then
+                DebugAssert(dbl_MortalityIncidents = 0)
             Else
-                al_MeanArray(i_Year) = i_MortalityIncidents / i_PequivalentBeginningPop
+                al_MeanArray(i_Year) = dbl_MortalityIncidents / i_RunsAliveAtYearStart
             End If
             ' Example: with 100 iterations, 90 runs having males after year 4, and 45 male deaths
             ' summed over year 5, the year-5 mean is 0.5.
-            i_PequivalentBeginningPop = a_SurvivingPops(i_Year)
+            i_RunsAliveAtYearStart = a_SurvivingPops(i_Year)
         Next
 
         Return al_MeanArray
@@ -832,13 +830,13 @@ Friend NotInheritable Class StochasticModeler
             End If
 
             'DIST
-            Dim bool_HighKI As Boolean = False
+            Dim bool_LowKI As Boolean = False
             ' Animals below the KI level are left out, as are KI 0, past breeding age, and those
             ' in NoBreed.
-            If dbl_GeneticKI < dbl_KI Then bool_HighKI = True
+            If dbl_GeneticKI < dbl_KI Then bool_LowKI = True
 
             'DIST
-            If Me.ZI.g_al_NoBreed.IndexOf(str_ID) < 0 And dbl_GeneticKI <> 0 And Not bool_HighAge And Not bool_HighKI Then
+            If Me.ZI.g_al_NoBreed.IndexOf(str_ID) < 0 And dbl_GeneticKI <> 0 And Not bool_HighAge And Not bool_LowKI Then
                 SD.CalculateMeanKinshipLists(str_ID, str_Sire, str_Dam, Me.g_al_MaleIdList, Me.g_al_FemaleIdList)
             End If
         Next
@@ -924,12 +922,12 @@ Friend NotInheritable Class StochasticModeler
         DebugAssert(Me.g_al_MaleGenePool.Count = Me.g_al_FemaleGenePool.Count)
 
         'Calculate Needed Births
-        Dim i_IdealBirths As Double
-        Dim i_MaxPairs As Double = Me.NumberOfPossiblePairs()
+        Dim dbl_NeededPairs As Double
+        Dim dbl_MaxPairs As Double = Me.NumberOfPossiblePairs()
 
-        i_IdealBirths = Me.NumberOfNeededPairs(i_Year)
+        dbl_NeededPairs = Me.NumberOfNeededPairs(i_Year)
 
-        Dim i_AllowedPairs As Double = Math.Min(i_MaxPairs, i_IdealBirths)
+        Dim dbl_AllowedPairs As Double = Math.Min(dbl_MaxPairs, dbl_NeededPairs)
 
         'Determine the number of Pairings
         Dim dbl_FertileFemales As Double = 0
@@ -954,7 +952,7 @@ Friend NotInheritable Class StochasticModeler
                     ' sum past the allowance is not counted. Example: with an allowance of 2.5 and
                     ' each female at 0.8, three pairs reach 2.4 and the fourth would reach 3.2, so
                     ' 3 is returned.
-                    If dbl_FertileFemales > i_AllowedPairs Then Exit For
+                    If dbl_FertileFemales > dbl_AllowedPairs Then Exit For
                     i_NAllowedPairs += 1
                 End If
             End If
@@ -997,14 +995,14 @@ Friend NotInheritable Class StochasticModeler
 
         ' A Nothing id skips the inbreeding step, so only the base and catastrophe values apply
         ' here.
-        Dim dbl_MoralityM As Double = Me.QxLookUp(Nothing, 0, True)
-        Dim dbl_MoralityF As Double = Me.QxLookUp(Nothing, 0, False)
+        Dim dbl_MortalityM As Double = Me.QxLookUp(Nothing, 0, True)
+        Dim dbl_MortalityF As Double = Me.QxLookUp(Nothing, 0, False)
 
         ' Births per sex are raised so the expected number surviving age class 0 still fills the
         ' shortfall. Example: a shortfall of 10, BSR 0.5 and age-0 Qx of 0.2 for both sexes give
         ' 6.25 + 6.25 = 12.5 births.
-        Dim dbl_NeededBirthsM As Double = (dbl_NIdealPop * Me.ZI.g_dbl_BSR) / (1 - dbl_MoralityM)
-        Dim dbl_NeededBirthsF As Double = (dbl_NIdealPop * (1 - Me.ZI.g_dbl_BSR)) / (1 - dbl_MoralityF)
+        Dim dbl_NeededBirthsM As Double = (dbl_NIdealPop * Me.ZI.g_dbl_BSR) / (1 - dbl_MortalityM)
+        Dim dbl_NeededBirthsF As Double = (dbl_NIdealPop * (1 - Me.ZI.g_dbl_BSR)) / (1 - dbl_MortalityF)
         Dim dbl_NeededBirths As Double = dbl_NeededBirthsM + dbl_NeededBirthsF
         ' A negative g_i_TPSBirths leaves the births uncapped.
         If Me.ZI.g_i_TPSBirths >= 0 Then dbl_NeededBirths = Math.Min(dbl_NeededBirths, Me.ZI.g_i_TPSBirths)
@@ -1021,21 +1019,21 @@ Friend NotInheritable Class StochasticModeler
         For i_Index As Integer = 0 To Me.g_al_MaleIdList.Count - 1
             Dim str_ID As String = CType(Me.g_al_MaleIdList(i_Index), String)
             Dim i_AgeClass As Integer = CType(Me.g_al_MaleAgeClass(i_Index), Integer)
-            Dim dbl_MoralityM As Double = Me.QxLookUp(str_ID, i_AgeClass, True)
+            Dim dbl_MortalityM As Double = Me.QxLookUp(str_ID, i_AgeClass, True)
 
             If i_AgeClass = 0 And i_Year = 1 Then Continue For
 
-            dbl_ExpectedDeaths += dbl_MoralityM
+            dbl_ExpectedDeaths += dbl_MortalityM
         Next
 
         For i_Index As Integer = 0 To Me.g_al_FemaleIdList.Count - 1
             Dim str_ID As String = CType(Me.g_al_FemaleIdList(i_Index), String)
             Dim i_AgeClass As Integer = CType(Me.g_al_FemaleAgeClass(i_Index), Integer)
-            Dim dbl_MoralityF As Double = Me.QxLookUp(str_ID, i_AgeClass, False)
+            Dim dbl_MortalityF As Double = Me.QxLookUp(str_ID, i_AgeClass, False)
 
             If i_AgeClass = 0 And i_Year = 1 Then Continue For
 
-            dbl_ExpectedDeaths += dbl_MoralityF
+            dbl_ExpectedDeaths += dbl_MortalityF
         Next
 
         Return dbl_ExpectedDeaths
@@ -1328,17 +1326,17 @@ Friend NotInheritable Class StochasticModeler
             Dim dbl_Cat_Qx As Double = CType(Me.ZI.g_al_CatQx(i_CatArrayIndex), Double)
 
             'DefinesSex
-            Dim bool_CatMaleModify As Boolean = False
+            Dim bool_CatSexMatches As Boolean = False
             If str_Sex = "Male" And bool_IsMale Then
-                bool_CatMaleModify = True
+                bool_CatSexMatches = True
             ElseIf str_Sex = "Female" And Not bool_IsMale Then
-                bool_CatMaleModify = True
+                bool_CatSexMatches = True
             ElseIf str_Sex = "Both" Then
-                bool_CatMaleModify = True
+                bool_CatSexMatches = True
             End If
 
             'Look For Change In Value
-            If bool_CatMaleModify = True And i_AgeClass >= i_MinAge And i_AgeClass <= i_MaxAge Then
+            If bool_CatSexMatches = True And i_AgeClass >= i_MinAge And i_AgeClass <= i_MaxAge Then
                 ' A value of 777 is passed over, so a later matching catastrophe or the incoming
                 ' value applies. The first matching entry replaces the value instead of scaling
                 ' it.
@@ -1365,17 +1363,17 @@ Friend NotInheritable Class StochasticModeler
             Dim dbl_I_PB As Double = CType(Me.ZI.g_al_IPB(i_Icounter), Double)
 
             'Defines Sex
-            Dim bool_IMaleModify As Boolean = False
+            Dim bool_ISexMatches As Boolean = False
             If str_Sex = "Male" And bool_IsMale Then
-                bool_IMaleModify = True
+                bool_ISexMatches = True
             ElseIf str_Sex = "Female" And Not bool_IsMale Then
-                bool_IMaleModify = True
+                bool_ISexMatches = True
             ElseIf str_Sex = "Both" Then
-                bool_IMaleModify = True
+                bool_ISexMatches = True
             End If
 
             'Look For Change In Value
-            If bool_IMaleModify = True And i_AgeClass >= i_MinAge And i_AgeClass <= i_MaxAge And dbl_ICE >= dbl_IThreshold Then
+            If bool_ISexMatches = True And i_AgeClass >= i_MinAge And i_AgeClass <= i_MaxAge And dbl_ICE >= dbl_IThreshold Then
                 ' The first matching row wins, and the threshold is inclusive. A value of 777 is
                 ' skipped in the same way as for catastrophes.
                 If bool_IsMort = True And dbl_I_Qx <> 777 Then
@@ -1413,10 +1411,7 @@ Friend NotInheritable Class StochasticModeler
             al_KI_Female = CType(al_MK_Female.Clone, ArrayList)
         End If
 
-        Dim al_temp1 As ArrayList = Nothing, al_temp2 As ArrayList = Nothing
-        Me.PairPools(al_KI_Male, al_KI_Female, al_temp1, al_temp2)
-        al_NewPairedMales = CType(al_temp1, ArrayList)
-        al_NewPairedFemales = CType(al_temp2, ArrayList)
+        Me.PairPools(al_KI_Male, al_KI_Female, al_NewPairedMales, al_NewPairedFemales)
     End Sub
 
     Private Shared Function MK_GeneticManagement(ByVal al_SexGenePool As ArrayList) As ArrayList
@@ -1473,8 +1468,8 @@ Friend NotInheritable Class StochasticModeler
             For i_Inst2 As Integer = 0 To al_FemaleGenePool.Count - 1
                 Dim str_Female As String = CType(al_FemaleGenePool(i_Inst2), String)
 
-                Dim bool_IByPass As Boolean = False
-                Dim bool_MKByPass As Boolean = False
+                Dim bool_ICEOk As Boolean = False
+                Dim bool_MKOk As Boolean = False
 
                 'DetermineICELevel     
                 If Me.ZI.g_bool_GM_ICE Then
@@ -1482,7 +1477,7 @@ Friend NotInheritable Class StochasticModeler
                     Dim i_FIndex As Integer = SD.g_al_GeneticIDList.IndexOf(str_Female)
                     Dim dbl_ICE As Double = SD.g_a_GeneticM(i_MIndex, i_FIndex)
                     ' The pair qualifies only when their matrix value is below g_dbl_ICELevel.
-                    If dbl_ICE < Me.ZI.g_dbl_ICELevel Then bool_IByPass = True
+                    If dbl_ICE < Me.ZI.g_dbl_ICELevel Then bool_ICEOk = True
                 End If
 
                 'DetermineMKLevel
@@ -1492,25 +1487,25 @@ Friend NotInheritable Class StochasticModeler
                     Dim dbl_AverageScore As Double = ((dbl_MaleScore + dbl_FemaleScore) / 2)
                     ' The pair qualifies only when their average effective MK is at or below the
                     ' population MK.
-                    If dbl_AverageScore <= dbl_PopMK Then bool_MKByPass = True
+                    If dbl_AverageScore <= dbl_PopMK Then bool_MKOk = True
                 End If
 
                 'IbySelectionType
-                Dim bool_ByPass As Boolean = False
+                Dim bool_PairQualifies As Boolean = False
                 If Me.ZI.g_bool_GM_ICE = True And Me.ZI.g_bool_GM_PopMK = True Then
-                    bool_ByPass = bool_IByPass And bool_MKByPass
+                    bool_PairQualifies = bool_ICEOk And bool_MKOk
                 ElseIf Me.ZI.g_bool_GM_ICE = True And Me.ZI.g_bool_GM_PopMK = False Then
-                    bool_ByPass = bool_IByPass
+                    bool_PairQualifies = bool_ICEOk
                 ElseIf Me.ZI.g_bool_GM_ICE = False And Me.ZI.g_bool_GM_PopMK = True Then
-                    bool_ByPass = bool_MKByPass
+                    bool_PairQualifies = bool_MKOk
                 Else
                     ' With neither ICE nor PopMK management on, every male and female combination
                     ' qualifies.
-                    bool_ByPass = True
+                    bool_PairQualifies = True
                 End If
 
                 'N
-                If bool_ByPass = True Then
+                If bool_PairQualifies = True Then
 
                     ' The male id is repeated once per female, so the two output lists are
                     ' parallel pairs, and one male can head several of them.

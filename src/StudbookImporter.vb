@@ -128,7 +128,7 @@ Friend NotInheritable Class StudbookImporter
     '                                    ByVal al_Inst As ArrayList) As Boolean
     'Parameters:     Integer index, ArrayList al_Inst
     'Returns:        Boolean (true or false)
-    'Description:    Checks to see if the user wants to input this student or not.
+    'Description:    Checks to see if the user wants to input this record or not.
     '***********************************************************************
     Friend Function InstPicker(ByVal i_Index As Integer, _
                              ByVal al_Inst As ArrayList) As Boolean
@@ -469,32 +469,32 @@ Friend NotInheritable Class StudbookImporter
         Dim bool_UnknownStartDate As Boolean = False
         Dim i_IndexMaybeUnknownStartDate As Integer = 0
 
-        For i_StudentId As Integer = i_FirstOcc To i_LastOcc
+        For i_Record As Integer = i_FirstOcc To i_LastOcc
 
-            Dim str_Lost As String = CStr(g_al_LostToFollowUpList(i_StudentId)) 'lost to followup
-            Dim str_TDateEnt As String = CStr(g_al_TDateEstList(i_StudentId)) 'Transfer Date Est
-            Dim str_Action As String = CStr(g_al_TransCodeList(i_StudentId)) 'Transfer Action Code
+            Dim str_Lost As String = CStr(g_al_LostToFollowUpList(i_Record)) 'lost to followup
+            Dim str_TDateEst As String = CStr(g_al_TDateEstList(i_Record)) 'Transfer Date Est
+            Dim str_Action As String = CStr(g_al_TransCodeList(i_Record)) 'Transfer Action Code
 
             ' Records marked "U" for lost to follow-up or for date estimate are skipped entirely.
-            If Not (str_Lost = "U") And Not (str_TDateEnt = "U") Then
+            If Not (str_Lost = "U") And Not (str_TDateEst = "U") Then
 
                 ' The duration starts at the first record with known follow-up and a known date,
                 ' which is not always the animal's first record.
                 If Not bool_UnknownStartDate Then
-                    i_IndexMaybeUnknownStartDate = i_StudentId
+                    i_IndexMaybeUnknownStartDate = i_Record
                     bool_UnknownStartDate = True
                 End If
 
-                If InstPicker(i_StudentId, g_al_AnalysisInst) Then
+                If InstPicker(i_Record, g_al_AnalysisInst) Then
 
                     ' Only the codes "AA", "AB" and "AS" can place the animal at risk; other codes
                     ' add nothing.
                     If (str_Action = "AA") Or (str_Action = "AB") Or (str_Action = "AS") Then
 
                         'Last observation
-                        If i_StudentId = i_LastOcc Then
+                        If i_Record = i_LastOcc Then
 
-                            Dim dte_TransDateEnd As Date = CDate(g_al_TransDateList(i_StudentId))
+                            Dim dte_TransDateEnd As Date = CDate(g_al_TransDateList(i_Record))
 
                             ' On the last record, Continue For ends the loop, so a last transfer
                             ' dated after the analysis date leaves the animal out.
@@ -507,17 +507,17 @@ Friend NotInheritable Class StudbookImporter
                             ' number. Example: 2.7 years is stored as 3 and 2.5 as 2.
                             g_al_UDuration.Add(CInt(d_Duration))
 
-                            g_al_UInst.Add(g_al_TransLocationList(i_StudentId))
+                            g_al_UInst.Add(g_al_TransLocationList(i_Record))
                             ' Exit For keeps each animal to at most one entry in the three
                             ' parallel lists.
                             Exit For
 
                         End If
 
-                        Dim dte_TransDateEndMaybe As Date = CDate(g_al_TransDateList(i_StudentId))
-                        ' i_StudentId + 1 stays in range because the last record either exited or
+                        Dim dte_TransDateEndMaybe As Date = CDate(g_al_TransDateList(i_Record))
+                        ' i_Record + 1 stays in range because the last record either exited or
                         ' continued above; the next record is read as this animal's next transfer.
-                        Dim dte_TransDateNext As Date = CDate(g_al_TransDateList(i_StudentId + 1))
+                        Dim dte_TransDateNext As Date = CDate(g_al_TransDateList(i_Record + 1))
 
                         ' The animal is at risk when the analysis date falls between this record's
                         ' date and the next one's, both ends inclusive.
@@ -527,7 +527,7 @@ Friend NotInheritable Class StudbookImporter
                             Dim d_Duration1 As Double = DateFunctions.CalculateAgeInYears(CDate(g_al_TransDateList(i_IndexMaybeUnknownStartDate)), g_dte_AnalysisDate)
                             g_al_UDuration.Add(CInt(d_Duration1))
 
-                            g_al_UInst.Add(g_al_TransLocationList(i_StudentId))
+                            g_al_UInst.Add(g_al_TransLocationList(i_Record))
                             Exit For
 
                         End If
@@ -539,7 +539,7 @@ Friend NotInheritable Class StudbookImporter
             End If
 
 
-        Next i_StudentId
+        Next i_Record
 
     End Sub
 
@@ -650,10 +650,10 @@ Friend NotInheritable Class StudbookImporter
             If d_BeginUserAge < 0 Then d_BeginUserAge = 0
 
             Dim str_Lost As String = CStr(g_al_LostToFollowUpList(i_FirstOcc))
-            Dim str_TDateEnt As String = CStr(g_al_TDateEstList(i_FirstOcc))
+            Dim str_TDateEst As String = CStr(g_al_TDateEstList(i_FirstOcc))
             Dim str_Action As String = CStr(g_al_TransCodeList(i_FirstOcc))
 
-            If Not (str_Lost = "U") And Not (str_TDateEnt = "U") Then
+            If Not (str_Lost = "U") And Not (str_TDateEst = "U") Then
 
                 If InstPicker(i_FirstOcc, al_Inst) Then
 
@@ -731,10 +731,10 @@ Friend NotInheritable Class StudbookImporter
             For i_Value As Integer = i_FirstOcc To i_LastOcc
 
                 Dim str_Lost As String = CStr(g_al_LostToFollowUpList(i_Value))
-                Dim str_TDateEnt As String = CStr(g_al_TDateEstList(i_Value))
+                Dim str_TDateEst As String = CStr(g_al_TDateEstList(i_Value))
                 Dim str_Action As String = CStr(g_al_TransCodeList(i_Value))
 
-                If Not (str_Lost = "U") And Not (str_TDateEnt = "U") Then
+                If Not (str_Lost = "U") And Not (str_TDateEst = "U") Then
 
                     If InstPicker(i_Value, al_Inst) Then
 
@@ -1353,23 +1353,23 @@ Friend NotInheritable Class StudbookImporter
         Dim al_ANO_Temp As New ArrayList
         Dim i_ANO_Total As Integer
 
-        Dim i_Difference As Integer = 0
+        Dim i_RunLength As Integer = 0
         For i_Index As Integer = 0 To al_ANO_DamIDList.Count - 1
 
-            i_Difference += 1
+            i_RunLength += 1
 
             ' The final entry always closes its run. If it differs from the entry before, that
             ' earlier run was already closed, so this run has length 1.
             If i_Index = al_ANO_DamIDList.Count - 1 Then
 
 
-                FemaleOffspringTallyHelper(i_Difference - 1, al_ANO_Temp)
+                FemaleOffspringTallyHelper(i_RunLength - 1, al_ANO_Temp)
 
             ElseIf (Not CStr((al_ANO_DamIDList(i_Index))) = CStr(al_ANO_DamIDList(i_Index + 1))) Or _
                     Not (CInt(al_ANO_DamIDAgeList(i_Index)) = CInt(al_ANO_DamIDAgeList(i_Index + 1))) Then
 
-                FemaleOffspringTallyHelper(i_Difference - 1, al_ANO_Temp)
-                i_Difference = 0
+                FemaleOffspringTallyHelper(i_RunLength - 1, al_ANO_Temp)
+                i_RunLength = 0
 
             End If
 
@@ -1540,10 +1540,10 @@ Friend NotInheritable Class StudbookImporter
 
                     ' The offspring must be in SD.g_al_GeneticIDList; its sire is taken from
                     ' there.
-                    Dim i_SireIndex As Integer = SD.g_al_GeneticIDList.IndexOf(str_Child)
+                    Dim i_ChildGeneticIndex As Integer = SD.g_al_GeneticIDList.IndexOf(str_Child)
 
                     'Retrieving the sire ID of the female's child 
-                    Dim str_SireId As String = CStr(SD.g_al_GeneticSireIdList(i_SireIndex))
+                    Dim str_SireId As String = CStr(SD.g_al_GeneticSireIdList(i_ChildGeneticIndex))
 
                     ' Both parents must be in one of the ID lists, so "WILD" and "UNK" parents
                     ' never form a pair.

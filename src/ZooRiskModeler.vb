@@ -36,7 +36,7 @@ Friend MustInherit Class ZooRiskModeler
 
         '****Set up Run TN chart properties
         '*** Release any data back to the control
-        ch_Run.ClearData(CType(67108864, SoftwareFX.ChartFX.ClearDataFlag))
+        ch_Run.ClearData(SoftwareFX.ChartFX.ClearDataFlag.AllData)
 
         '*** Set x-axis series limits
         ch_Run.AxisX.Min = 0
@@ -101,7 +101,7 @@ Friend MustInherit Class ZooRiskModeler
     '********************************************************************************
     Protected Function CalculateTPS(ByVal i_ModelYears As Integer, ByVal i_InitialN As Integer) As ArrayList
         '********************************************************************************
-        Dim i_TPS As Double
+        Dim dbl_TPS As Double
         ' Returns i_ModelYears + 1 Doubles, one for each year from 0 to i_ModelYears. A negative
         ' g_i_TPSYears gives a flat g_i_TPS every year. Otherwise the size ramps linearly from
         ' i_InitialN and reaches g_i_TPS at year g_i_TPSYears, staying there afterwards. For
@@ -116,15 +116,15 @@ Friend MustInherit Class ZooRiskModeler
 
             '*** Local variable that holds the population size for a given analysis year
             '*** Initialise as the current constant TPS value
-            i_TPS = ZI.g_i_TPS
+            dbl_TPS = ZI.g_i_TPS
 
             '*** If the TPS is being changed (not default)
             If ZI.g_i_TPSYears >= 0 Then
 
                 '*** If the current model year is after the completion of the scheduled
-                '*** change in TPS then set i_TPS to the new TPS value
+                '*** change in TPS then set dbl_TPS to the new TPS value
                 If (i >= ZI.g_i_TPSYears) Then
-                    i_TPS = ZI.g_i_TPS
+                    dbl_TPS = ZI.g_i_TPS
 
                     '*** Otherwise calculate what the TPS is expected to be for the
                     '*** current model year
@@ -134,13 +134,13 @@ Friend MustInherit Class ZooRiskModeler
                     '*** size to the required TPS by the given year
                     d_TPSSlope = (ZI.g_i_TPS - i_InitialN) / ZI.g_i_TPSYears
                     '*** Apply the slope to the y-intercept, which is the current year
-                    i_TPS = (d_TPSSlope * i) + i_InitialN
+                    dbl_TPS = (d_TPSSlope * i) + i_InitialN
                 End If
 
             End If
 
             '*** Store the TPS for the given year of the analysis in the dynamic array
-            alTPS.Add(i_TPS)
+            alTPS.Add(dbl_TPS)
         Next i
         Return alTPS
 
