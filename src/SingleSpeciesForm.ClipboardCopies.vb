@@ -26,13 +26,13 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         rtbx_Clipboard.AppendText(vbCrLf)
 
-        Dim cantBreed As New ArrayList
-        Dim cantBeIncluded As New ArrayList
+        Dim al_TooOldToBreed As New ArrayList
+        Dim al_BelowKIThreshold As New ArrayList
         ' GetMKListsForCC fills the two lists passed in. The first is reported as above the oldest
         ' breeding age class and the second as below the % known cut off, so the argument order
         ' must match the labels on the next line.
-        GetMKListsForCC(cantBreed, cantBeIncluded)
-        rtbx_Clipboard.SelectionFont = RegularFont : rtbx_Clipboard.AppendText("Also not included in MK calculations and not allowed to breed:" & vbCrLf & "Individuals that are above the oldest breeding age class: " & ToCommaSeparatedString(cantBreed) & vbCrLf & "Individuals that are below % known cut off: " & ToCommaSeparatedString(cantBeIncluded) & vbCrLf & vbCrLf)
+        GetMKListsForCC(al_TooOldToBreed, al_BelowKIThreshold)
+        rtbx_Clipboard.SelectionFont = RegularFont : rtbx_Clipboard.AppendText("Also not included in MK calculations and not allowed to breed:" & vbCrLf & "Individuals that are above the oldest breeding age class: " & ToCommaSeparatedString(al_TooOldToBreed) & vbCrLf & "Individuals that are below % known cut off: " & ToCommaSeparatedString(al_BelowKIThreshold) & vbCrLf & vbCrLf)
 
         ' tbx_Notes is the single notes box that every handler reads, so each section repeats the
         ' same notes text under its own label.
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         ' Paste on the line after reads the system clipboard, so it depends on this Export having
         ' put the chart there. Anything copied between the two calls would be pasted instead.
-        ch_Offspring.Export(CType(4, SoftwareFX.ChartFX.FileFormat))
+        ch_Offspring.Export(SoftwareFX.ChartFX.FileFormat.Bitmap)
 
         ' Paste inserts at the current selection, which the AppendText just before it leaves at
         ' the end of the box, so the chart lands under its heading.
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         rtbx_Clipboard.SelectionFont = BoldFont : rtbx_Clipboard.AppendText("Age Pyramid Chart" & vbCrLf & vbCrLf)
 
         ' Same clipboard dependency as the offspring chart: Export must run right before Paste.
-        ch_AgePyramid.Export(CType(4, SoftwareFX.ChartFX.FileFormat))
+        ch_AgePyramid.Export(SoftwareFX.ChartFX.FileFormat.Bitmap)
 
         rtbx_Clipboard.Paste() : rtbx_Clipboard.AppendText(vbCrLf & vbCrLf)
 
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         rtbx_Clipboard.SelectionFont = BoldFont : rtbx_Clipboard.AppendText("Result Graphs" & vbCrLf & vbCrLf)
 
         ' Same clipboard dependency as the other charts: Export must run right before Paste.
-        ch_ResultGraph.Export(CType(4, SoftwareFX.ChartFX.FileFormat))
+        ch_ResultGraph.Export(SoftwareFX.ChartFX.FileFormat.Bitmap)
 
         rtbx_Clipboard.Paste() : rtbx_Clipboard.AppendText(vbCrLf & vbCrLf)
 
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         ' Same clipboard dependency as the other charts. Here Paste and the following line breaks
         ' are separate statements, but the order is the same.
-        ch_AgePyramidGraph.Export(CType(4, SoftwareFX.ChartFX.FileFormat))
+        ch_AgePyramidGraph.Export(SoftwareFX.ChartFX.FileFormat.Bitmap)
 
         rtbx_Clipboard.Paste()
 

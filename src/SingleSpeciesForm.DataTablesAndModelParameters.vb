@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         ButtonFunctions.Toggle_ONOFF(btn_MO_GM)
 
-        ' Turning the metapopulation option on also forces genetics on. Turning it off leaves
+        ' Turning the genetic management option on also forces genetics on. Turning it off leaves
         ' genetics as it is.
         If ButtonFunctions.IsON(btn_MO_GM) Then
             ButtonFunctions.Button_ON(btn_MO_Genetics)
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     End Sub
 
-#Region "Natural Density Dependency Tab"
+#Region "Target Population Size Tab"
 
     Private Sub btn_TPSYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_TPSYes.Click
 
@@ -472,9 +472,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     End Sub
 
-#End Region 'Natural Density Dependency Tab
+#End Region 'Target Population Size Tab
 
-#Region "Geographical Metapopulation Tab"
+#Region "Genetic Management Tab"
 
     Private Sub btn_GMYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_GMYes.Click
 
@@ -540,11 +540,11 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     End Sub
 
-#End Region 'Geographical Metapopulation Tab
+#End Region 'Genetic Management Tab
 
 #End Region 'Modifier Options
 
-#Region "Import/Export MetaPopulation Tab"
+#Region "Import/Export Tab"
 
     Private Shared Sub CopySelectedEntries(ByVal dg_Grid As DataGrid)
 
@@ -830,7 +830,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     End Sub
 
-#End Region 'Import/Export MetaPopulation Tab
+#End Region 'Import/Export Tab
 
 #Region "Catastrophes Tab"
 
@@ -1011,15 +1011,15 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         Dim dr_Inbreeding As DataRow
         Dim dt_Inbreeding As DataTable
-        Dim i_NumCat As Integer
+        Dim i_NumEntries As Integer
 
         dt_Inbreeding = CType(dg_Inbreeding.DataSource, DataTable)
-        i_NumCat = dt_Inbreeding.Rows.Count
+        i_NumEntries = dt_Inbreeding.Rows.Count
 
         dr_Inbreeding = dt_Inbreeding.NewRow
 
         ' Uses the same nine-column layout and starting values as a new catastrophe row.
-        dr_Inbreeding.Item(0) = i_NumCat + 1
+        dr_Inbreeding.Item(0) = i_NumEntries + 1
         dr_Inbreeding.Item(1) = 0
         dr_Inbreeding.Item(2) = ""
         dr_Inbreeding.Item(3) = 0

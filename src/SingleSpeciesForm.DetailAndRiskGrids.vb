@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         ' One row for each of the two label rows plus one per year from 0 to maxNumYears.
         ' Scenarios of 50 and 100 years give 103 rows. A scenario shorter than the longest leaves
         ' its lower rows blank.
-        For j As Integer = 0 To CInt((maxNumYears + 2))
+        For j As Integer = 0 To maxNumYears + 2
             row = DT.NewRow
             ' Populate each column in the Row with the current Row value
             For i As Integer = 0 To DT.Columns.Count - 1
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'Build required number of Rows
         Dim row As DataRow
         ' Same sizing as the demographic grid: two label rows plus years 0 to maxNumYears.
-        For j As Integer = 0 To CInt((maxNumYears + 2))
+        For j As Integer = 0 To maxNumYears + 2
             row = DT.NewRow
             ' Populate each column in the Row with the current Row value
             For i As Integer = 0 To DT.Columns.Count - 1
@@ -515,9 +515,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         ' Five fixed rows, one per risk test, in the order their results are loaded below and
         ' their labels are copied into dg_CRR.
-        For yrloc As Integer = 0 To 4
+        For i_Test As Integer = 0 To 4
             Dim DR As DataRow = dataX.NewRow
-            Select Case yrloc
+            Select Case i_Test
                 Case 0
                     ' Indexes 0 and 3 to 6 follow the column order RT, RR, RC, C, E, V, LR, so C
                     ' to LR hold the thresholds for each category.
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             Dim remainder As Integer
             ' Even scenario indexes (0, 2, 4) get HiLiteTextBoxColumn and odd ones get plain
             ' columns, so neighbouring scenarios are drawn differently.
-            Dim quot As Integer = Math.DivRem(scenario, 2, remainder)
+            Math.DivRem(scenario, 2, remainder)
             If remainder = 0 Then 'differentiates between scenarios so colouring from HiLiteTextColumn changes between columns
                 'align colours of RR and RC for each two columns from HiLiteTextColumn
                 textColumnRR = New HiLiteTextBoxColumn(dg_CRR)
@@ -704,26 +704,26 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             ' including empty, this scenario's pair of columns keeps only its heading and the
             ' blanks set above.
             If riskResults.Count = 5 And riskScores.Count = 5 Then
-                ' DataGrid.Item takes the row first and the column second, so rowLoc selects this
+                ' DataGrid.Item takes the row first and the column second, so colLoc selects this
                 ' scenario's Risk Results column, 2 * scenarioLoc + 1. Scenario 2 writes rows 1 to
                 ' 5 of column 5.
-                Dim rowLoc As Integer = scenarioLoc * 2 + 1
+                Dim colLoc As Integer = scenarioLoc * 2 + 1
                 For z As Integer = 1 To 5
-                    dg_CRR.Item(z, rowLoc) = CStr(riskResults.Item(z - 1))
+                    dg_CRR.Item(z, colLoc) = CStr(riskResults.Item(z - 1))
                 Next
 
                 'Calculate and Display Overall/Summary Threat Categorization
-                rowLoc = scenarioLoc * 2 + 2
+                colLoc = scenarioLoc * 2 + 2
 
                 ' Row 0 of the Risk Category column holds the overall result, next to the scenario
                 ' heading in the column to its left. Rows 1 to 5 below it take the five scores.
-                dg_CRR.Item(0, rowLoc) = GetOveralIUCNScore(riskScores)
+                dg_CRR.Item(0, colLoc) = GetOveralIUCNScore(riskScores)
 
 
                 ' Scores go down the Risk Category column, beside the matching results in rows 1
                 ' to 5.
                 For Z = 1 To 5
-                    dg_CRR.Item(Z, rowLoc) = CStr(riskScores.Item(Z - 1))
+                    dg_CRR.Item(Z, colLoc) = CStr(riskScores.Item(Z - 1))
                 Next
             End If
 

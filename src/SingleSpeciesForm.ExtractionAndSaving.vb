@@ -156,8 +156,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     Private Function ExtractGenetics(ByVal SI As StudbookImporter) As Boolean
         ' True means the user cancelled, and none of the genetics tables are built or saved.
-        Dim b_Cancel As Boolean = SI.KICalculator
-        If b_Cancel Then Return True
+        If SI.KICalculator Then Return True
         SD.GeneticMatrixCreator()
         SI.GeneticNavigatorProjector()
         SaveSetup_GENKI()
@@ -201,30 +200,30 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Dim span As TimeSpan
         Dim days As Double
         Dim years As Double
-        Dim genlrange As DateTime
-        Dim DrsPair As Integer
+        Dim dte_GenerationStart As DateTime
+        Dim i_DistinctPairs As Integer
         Dim int_KnownDamFemaleOffspring As Integer = 0
-        Dim int_KnownDamUnknownBirthFemaleOffspring As Integer = 0
-        Dim int_KnownDamUnknownBirthMaleOffspring As Integer = 0
+        Dim int_UnknownAgeDam As Integer = 0
+        Dim int_UnknownAgeOffspring As Integer = 0
         Dim int_UnknownDamFemaleOffspring As Integer = 0
 
-        SI.FemaleOffspringCounts(int_KnownDamFemaleOffspring, int_KnownDamUnknownBirthFemaleOffspring, int_UnknownDamFemaleOffspring, int_KnownDamUnknownBirthMaleOffspring)
+        SI.FemaleOffspringCounts(int_KnownDamFemaleOffspring, int_UnknownAgeDam, int_UnknownDamFemaleOffspring, int_UnknownAgeOffspring)
         Dim str_Notes As String = "The probability of breeding rates are based on " & int_KnownDamFemaleOffspring & " offspring with known births and known age dams." _
         & vbCrLf & "Excluded from analysis were:" _
-        & vbCrLf & "Number of offspring with known births in fecundity window and unknown age dam = " & int_KnownDamUnknownBirthFemaleOffspring _
+        & vbCrLf & "Number of offspring with known births in fecundity window and unknown age dam = " & int_UnknownAgeDam _
         & vbCrLf & "Number of offspring with known births in fecundity window and unknown dam = " & int_UnknownDamFemaleOffspring _
-        & vbCrLf & "Number of offspring with unknown births and known dam = " & int_KnownDamUnknownBirthMaleOffspring
+        & vbCrLf & "Number of offspring with unknown births and known dam = " & int_UnknownAgeOffspring
         SaveNotes("FEMALE_NOTES", str_Notes)
 
         ' Generation length in years becomes a whole number of days counted back from the analysis
         ' date. For example, 4.2 years × 365.25 = 1534.05, which rounds to 1534 days.
         ' DistinctPairs then counts breeding pairs between that start point and the analysis date.
         years = SI.MeanGenerationLength
-        days = years * 365.25
+        days = years * DateFunctions.DaysInYear
         span = New TimeSpan(CInt(Math.Round(days)), 0, 0, 0)
-        genlrange = SI.g_dte_AnalysisDate.Subtract(span)
-        DrsPair = SI.DistinctPairs(genlrange, SI.g_dte_AnalysisDate)
-        SaveSetup_RISK(DrsPair, years)
+        dte_GenerationStart = SI.g_dte_AnalysisDate.Subtract(span)
+        i_DistinctPairs = SI.DistinctPairs(dte_GenerationStart, SI.g_dte_AnalysisDate)
+        SaveSetup_RISK(i_DistinctPairs, years)
     End Sub
 
     Private Sub ExtractReportErrors(ByVal SI As StudbookImporter)
@@ -298,7 +297,6 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Dim str_MasterId As String
         Dim arrayid As Integer
         Dim loopdate As DateTime
-        Dim fy As Integer
         Dim sex As Integer
 
         ' There is one slot per calendar year the window touches, including partial first and last
@@ -320,10 +318,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 If Not CStr(SI.g_al_LostToFollowUpList.Item(arrayid)) = "U" And Not CStr(SI.g_al_TDateEstList.Item(arrayid)) = "U" Then
                     loopdate = SI.g_al_TransDateList.Item(arrayid)
                     If CStr(SI.g_al_TransCodeList.Item(arrayid)) = "AA" And loopdate >= SI.g_dte_FecStartDate And loopdate <= SI.g_dte_FecEndDate And SI.InstPicker(arrayid, SI.g_al_FecInst) Then
-                        fy = loopdate.Year
                         ' The year is always found, because loopdate lies inside the fecundity
                         ' window and al_Years holds every year of that window.
-                        d = al_Years.IndexOf(fy)
+                        d = al_Years.IndexOf(loopdate.Year)
                         sex = SD.g_al_SexIndex(i)
                         Select Case sex
                             ' Sex codes 1, 2 and 6 count as male, and 0, 3 and 7 as female. Any
@@ -343,9 +340,9 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     End Sub
 
     ''' <summary>
-    ''' The stored age class counts and TPS settings are read before anything is saved, then
-    ''' compared with the new values. If any of them changed, the current scenario's results are
-    ''' erased and reloaded.
+    ''' The stored age class counts and the years and iterations settings are read before anything
+    ''' is saved, then compared with the new values. If any of them changed, the current
+    ''' scenario's results are erased and reloaded.
     ''' </summary>
     Private Sub SaveAll()
         Dim cur_Previous As Cursor = Cursor
@@ -353,10 +350,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         Dim int_MaleAgeClasses As Integer = LoadSetup_MMDGRID_MaxAgeClass()
         Dim int_FemaleAgeClasses As Integer = LoadSetup_MFDGRID_MaxAgeClass()
-        Dim int_TPSYears As Integer = 0, int_TPSBirths As Integer = 0
+        Dim int_Years As Integer = 0, int_Iterations As Integer = 0
         ' This must come before SaveModelParameters and SaveDataTables, which overwrite the stored
         ' values it reads.
-        LoadSetup_SETTINGS(int_TPSYears, int_TPSBirths)
+        LoadSetup_SETTINGS(int_Years, int_Iterations)
 
         SaveModelParameters()
         SaveDataTables()
@@ -368,8 +365,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         If Not int_MaleAgeClasses = GetLargestMaleAgeClass() _
             Or Not int_FemaleAgeClasses = GetLargestFemaleAgeClass() _
-            Or Not int_TPSYears = SafeInteger(dg_ModelSettings.Item(0, 1)) _
-            Or Not int_TPSBirths = SafeInteger(dg_ModelSettings.Item(1, 1)) _
+            Or Not int_Years = SafeInteger(dg_ModelSettings.Item(0, 1)) _
+            Or Not int_Iterations = SafeInteger(dg_ModelSettings.Item(1, 1)) _
         Then
             EraseScenarioResults(CurrentScenario)
             LoadResults()
@@ -483,7 +480,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         Dim i As Integer
         Dim str_Sex As String, str_Age As String, str_MasterId As String, str_BreedingSeason As String
-        Dim int_Sex, int_Age As Integer, Namevalue As Integer, IdList_arraylocation As Integer
+        Dim int_Sex, int_Age As Integer, i_IdIndex As Integer, i_UIdIndex As Integer
         Dim RiskArrayPosition As Integer
 
         For i = 0 To dt_UnknownSex.Rows.Count - 1
@@ -520,12 +517,12 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 End Select
                 ' The sex code is stored in the main ID index if the ID is there, otherwise in the
                 ' U list index. An ID in neither list keeps its old code.
-                Namevalue = SD.g_al_IdList.IndexOf(str_MasterId)
-                If Not Namevalue < 0 Then
-                    SD.g_al_SexIndex.Item(Namevalue) = int_Sex
+                i_IdIndex = SD.g_al_IdList.IndexOf(str_MasterId)
+                If Not i_IdIndex < 0 Then
+                    SD.g_al_SexIndex.Item(i_IdIndex) = int_Sex
                 Else
-                    IdList_arraylocation = SD.g_al_UIdList.IndexOf(str_MasterId)
-                    If Not IdList_arraylocation < 0 Then SD.g_al_USexIndex.Item(IdList_arraylocation) = int_Sex
+                    i_UIdIndex = SD.g_al_UIdList.IndexOf(str_MasterId)
+                    If Not i_UIdIndex < 0 Then SD.g_al_USexIndex.Item(i_UIdIndex) = int_Sex
                 End If
                 dg_Included_Refresh(str_MasterId, str_Sex, str_Age)
                 dg_Excluded_Refresh(str_MasterId, str_Sex, str_Age)

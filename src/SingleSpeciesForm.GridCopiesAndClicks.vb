@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
             ' Run, like Clipboard, has no sub-pages, so its notes are loaded here. The help text
             ' is set here too.
-            NotesMana("RUN_NOTES")
+            NotesManage("RUN_NOTES")
 
 
             tbx_Help.Text = "On this screen you can run different types of simulations.  " & _
@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_Main.Tag = tsb_Clipboard
 
             ' Clipboard loads notes but sets no help text, so tbx_Help stays cleared.
-            NotesMana("CLIPBOARD_NOTES")
+            NotesManage("CLIPBOARD_NOTES")
 
         ElseIf item Is tsb_ScenarioManager Then
 
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_DataEntry.SelectedTab = tpg_StudbookExtraction
             tct_DataEntry.Tag = tsb_StudbookExtraction
 
-            NotesMana("EXTRACT_NOTES")
+            NotesManage("EXTRACT_NOTES")
 
             ' Extraction help only points to the manual. The page's own guidance comes through
             ' EXTRACT_NOTES.
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_LivingPopulation.SelectedTab = tpg_IdsWithKnownAges
             tct_LivingPopulation.Tag = tsb_IdsWithKnownAges
 
-            NotesMana("INCLUDED_NOTES")
+            NotesManage("INCLUDED_NOTES")
 
             ' This text describes the Allow Breed column and the Included and Excluded tables. It
             ' should be kept in line with dg_Included and dg_Excluded.
@@ -674,7 +674,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_LivingPopulation.SelectedTab = tpg_IdsWithUnknownAges
             tct_LivingPopulation.Tag = tsb_IdsWithUnknownAges
 
-            NotesMana("UNKAGE_NOTES")
+            NotesManage("UNKAGE_NOTES")
 
             tbx_Help.Text = "Use this table to assign ages to individuals with unknown birthdates " & _
                             "that are in your living population.  " & _
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_LivingPopulation.SelectedTab = tpg_IdsWithUnknownSex
             tct_LivingPopulation.Tag = tsb_IdsWithUnknownSex
 
-            NotesMana("UNKSEX_NOTES")
+            NotesManage("UNKSEX_NOTES")
 
             tbx_Help.Text = "Use this table to assign sexes to individuals with unknown sex " & _
                             "that are in your living population."
@@ -730,7 +730,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_DataTables.SelectedTab = tpg_MaleDataTables
             tct_DataTables.Tag = tsb_MaleDataTables
 
-            NotesMana("MALE_NOTES")
+            NotesManage("MALE_NOTES")
 
             ' The help text uses '' inside the string, so the reader sees two single quotes around
             ' column names, not a double quote.
@@ -749,7 +749,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_DataTables.SelectedTab = tpg_FemaleDataTables
             tct_DataTables.Tag = tsb_FemaleDataTables
 
-            NotesMana("FEMALE_NOTES")
+            NotesManage("FEMALE_NOTES")
 
             tbx_Help.Text = "Use the Model Data Table on the right to alter the age-specific " & _
                             "mortality rates for each age class, if desired.  " & _
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_DataTables.SelectedTab = tpg_Offspring
             tct_DataTables.Tag = tsb_Offspring
 
-            NotesMana("OFFSPRING_NOTES")
+            NotesManage("OFFSPRING_NOTES")
 
             tbx_Help.Text = "The Annual Number of Offspring (ANO) is the distribution of the " & _
                             "total number of offspring an individual female could produce " & _
@@ -789,7 +789,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_DataTables.SelectedTab = tpg_AgePyramid
             tct_DataTables.Tag = tsb_AgePyramid
 
-            NotesMana("AGEPYRAMID_NOTES")
+            NotesManage("AGEPYRAMID_NOTES")
 
             tbx_Help.Text = "The age pyramid displays the number of males (blue) and females (red) " & _
                             "of each age in your living population.  These data are based on " & _
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_DataTables.SelectedTab = tpg_BirthSexRatio
             tct_DataTables.Tag = tsb_BirthSexRatio
 
-            NotesMana("BSR_NOTES")
+            NotesManage("BSR_NOTES")
 
             tbx_Help.Text = "The model birth sex ratio (BSR) is the proportion of births " & _
                             "which will be male in the future projections and can range from " & _

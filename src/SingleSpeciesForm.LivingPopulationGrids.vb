@@ -26,14 +26,14 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     Dim animalSire, animalDam As String
     Dim i As Integer, j As Integer, k As Integer
     Dim b_TooOldToBreed, b_BelowKIThreshold As Boolean
-    Dim d_GraphicalMinKI As Double
+    Dim d_MinKI As Double
 
     'Use the Minimum Known Inbreeding from the MO/GM section of the Zoorisk Options form
-    d_GraphicalMinKI = -1   'all animals will have a KI >= -1
+    d_MinKI = -1   'all animals will have a KI >= -1
     ' The text box holds a percentage, while KI is compared as a fraction, so "25" becomes 0.25.
     ' Both buttons must be on. Otherwise the threshold stays at -1 and the KI test below flags no
     ' animal.
-    If ButtonFunctions.IsON(btn_MO_GM) And ButtonFunctions.IsON(btn_GM_KI) Then d_GraphicalMinKI = (CastFunctions.SafeDouble(tbx_GM_KI.Text) / 100)
+    If ButtonFunctions.IsON(btn_MO_GM) And ButtonFunctions.IsON(btn_GM_KI) Then d_MinKI = (CastFunctions.SafeDouble(tbx_GM_KI.Text) / 100)
 
     'Loop through mating intervals and ID animals that Breed anytime from year 2 - 10
     With CType(dg_Included.DataSource, DataTable)
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         b_BelowKIThreshold = False
         ' This is a strict less-than, so an animal whose KI equals the threshold is kept.
-        If animalKI < d_GraphicalMinKI Then b_BelowKIThreshold = True 'He/She cannot breed
+        If animalKI < d_MinKI Then b_BelowKIThreshold = True 'He/She cannot breed
 
         ' BREED must be exactly the string "YES". Each animal that passes gets its own call, and
         ' every call receives the full male and female at-risk lists.
@@ -104,13 +104,13 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     Dim animalSire, animalDam As String
     Dim i As Integer, j As Integer, k As Integer
     Dim b_TooOldToBreed, b_BelowKIThreshold As Boolean
-    Dim d_GraphicalMinKI As Double
+    Dim d_MinKI As Double
 
     'Use the Minimum Known Inbreeding from the MO/GM section of the Zoorisk Options form
-    d_GraphicalMinKI = -1   'all animals will have a KI >= -1
+    d_MinKI = -1   'all animals will have a KI >= -1
     ' Same scale as the mean kinship calculation: percentage text divided by 100, with -1 kept
     ' unless both buttons are on.
-    If ButtonFunctions.IsON(btn_MO_GM) And ButtonFunctions.IsON(btn_GM_KI) Then d_GraphicalMinKI = (CastFunctions.SafeDouble(tbx_GM_KI.Text) / 100)
+    If ButtonFunctions.IsON(btn_MO_GM) And ButtonFunctions.IsON(btn_GM_KI) Then d_MinKI = (CastFunctions.SafeDouble(tbx_GM_KI.Text) / 100)
 
     'Loop through mating intervals and ID animals that Breed anytime from year 2 - 10
     With CType(dg_Included.DataSource, DataTable)
@@ -139,12 +139,12 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         End If
 
         b_BelowKIThreshold = False
-        If animalKI < d_GraphicalMinKI Then b_BelowKIThreshold = True
+        If animalKI < d_MinKI Then b_BelowKIThreshold = True
 
         ' These tests are copied from CalculateMeanKinshipLists. If the two drift apart, these
         ' lists stop naming the animals that method skips.
-        If CBool(b_TooOldToBreed) Then al_TooOldToBreed.Add(animalID)
-        If CBool(b_BelowKIThreshold) Then al_TooMuchUnknownness.Add(animalID)
+        If b_TooOldToBreed Then al_TooOldToBreed.Add(animalID)
+        If b_BelowKIThreshold Then al_TooMuchUnknownness.Add(animalID)
 
       Next i
     End With

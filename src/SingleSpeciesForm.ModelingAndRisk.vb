@@ -20,16 +20,16 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             Dim i_InbreedingMinAge As Integer = CastFunctions.SafeInteger(dg_Inbreeding.Item(i_InbreedingRow, 3))
             Dim i_InbreedingMaxAge As Integer = CastFunctions.SafeInteger(dg_Inbreeding.Item(i_InbreedingRow, 4))
 
-            Dim d_SexBaseline_QxPB As Double = 0
-            Dim d_SexBaseline_QxChg As Double = 0
-            Dim d_SexIPYChg_QxPB As Double = 0
-            Dim d_SexIPYChg_QxChg As Double = 0
-            GetQxPBValues(s_InbreedingSex, i_InbreedingMinAge, i_InbreedingMaxAge, d_SexBaseline_QxPB, d_SexBaseline_QxChg, d_SexIPYChg_QxPB, d_SexIPYChg_QxChg)
+            Dim dbl_MinQx As Double = 0
+            Dim dbl_MaxQx As Double = 0
+            Dim dbl_MinPB As Double = 0
+            Dim dbl_MaxPB As Double = 0
+            GetQxPBValues(s_InbreedingSex, i_InbreedingMinAge, i_InbreedingMaxAge, dbl_MinQx, dbl_MaxQx, dbl_MinPB, dbl_MaxPB)
 
-            ' Column 5 receives the baseline values and column 6 the IPY change values. Columns 7
-            ' and 8 are left for NewZI to read.
-            dg_Inbreeding.Item(i_InbreedingRow, 5) = FormatQxPBValues(d_SexBaseline_QxPB, d_SexBaseline_QxChg)
-            dg_Inbreeding.Item(i_InbreedingRow, 6) = FormatQxPBValues(d_SexIPYChg_QxPB, d_SexIPYChg_QxChg)
+            ' Column 5 receives the Qx range and column 6 the PB range. Columns 7 and 8 are left
+            ' for NewZI to read.
+            dg_Inbreeding.Item(i_InbreedingRow, 5) = FormatQxPBValues(dbl_MinQx, dbl_MaxQx)
+            dg_Inbreeding.Item(i_InbreedingRow, 6) = FormatQxPBValues(dbl_MinPB, dbl_MaxPB)
         Next i_InbreedingRow
         ' Mono's DataGrid does not repaint cells written through its indexer (Windows does).
         dg_Inbreeding.Invalidate()
@@ -122,11 +122,11 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         LoadSetup_MFDGRID(ZI)
         LoadSetup_MODGRID(ZI)
         If ZI.g_bool_TPS = True Then
-            ZI.g_i_TPS = CInt(CType(tbx_TPS.Text, Integer))
+            ZI.g_i_TPS = CInt(tbx_TPS.Text)
             ' Only the checked radio button's limit is set. The other stays at ZooRiskInput's
             ' default.
-            If rbtn_TPSYears.Checked Then ZI.g_i_TPSYears = CInt(CType(tbx_TPSYears.Text, Integer))
-            If rbtn_TPSBirths.Checked Then ZI.g_i_TPSBirths = CInt(CType(tbx_TPSBirths.Text, Integer))
+            If rbtn_TPSYears.Checked Then ZI.g_i_TPSYears = CInt(tbx_TPSYears.Text)
+            If rbtn_TPSBirths.Checked Then ZI.g_i_TPSBirths = CInt(tbx_TPSBirths.Text)
         End If
         If ZI.g_bool_GM = True Then
             ZI.g_bool_GM_MK = IsON(btn_GM_MK)
@@ -153,15 +153,15 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         End If
         If ZI.g_bool_Cat = True Then
             Dim dt_Catastrophes As DataTable = CType(dg_Catastrophes.DataSource, DataTable)
-            Dim i_dbl_Catastrophes As Integer
-            For i_dbl_Catastrophes = 0 To dt_Catastrophes.Rows.Count - 1
-                ZI.g_al_CatOccuring.Add(CastFunctions.SafeDouble(dg_Catastrophes.Item(i_dbl_Catastrophes, 1)))
-                ZI.g_al_CatSex.Add(CastFunctions.SafeString(dg_Catastrophes.Item(i_dbl_Catastrophes, 2)))
-                ZI.g_al_CatMinAge.Add(CastFunctions.SafeInteger(dg_Catastrophes.Item(i_dbl_Catastrophes, 3)))
-                ZI.g_al_CatMaxAge.Add(CastFunctions.SafeInteger(dg_Catastrophes.Item(i_dbl_Catastrophes, 4)))
+            Dim i_Catastrophe As Integer
+            For i_Catastrophe = 0 To dt_Catastrophes.Rows.Count - 1
+                ZI.g_al_CatOccuring.Add(CastFunctions.SafeDouble(dg_Catastrophes.Item(i_Catastrophe, 1)))
+                ZI.g_al_CatSex.Add(CastFunctions.SafeString(dg_Catastrophes.Item(i_Catastrophe, 2)))
+                ZI.g_al_CatMinAge.Add(CastFunctions.SafeInteger(dg_Catastrophes.Item(i_Catastrophe, 3)))
+                ZI.g_al_CatMaxAge.Add(CastFunctions.SafeInteger(dg_Catastrophes.Item(i_Catastrophe, 4)))
 
-                Dim s_MortFert As String = CastFunctions.SafeString(dg_Catastrophes.Item(i_dbl_Catastrophes, 7))
-                Dim d_MortFert As Double = CastFunctions.SafeDouble(dg_Catastrophes.Item(i_dbl_Catastrophes, 8))
+                Dim s_MortFert As String = CastFunctions.SafeString(dg_Catastrophes.Item(i_Catastrophe, 7))
+                Dim d_MortFert As Double = CastFunctions.SafeDouble(dg_Catastrophes.Item(i_Catastrophe, 8))
                 If s_MortFert = "Mortality" Then
                     ZI.g_al_CatQx.Add(d_MortFert)
                     ' A row changes either mortality or fertility, never both. The list it doesn't
@@ -174,19 +174,19 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                     ZI.g_al_CatPB.Add(d_MortFert)
                 End If
 
-            Next i_dbl_Catastrophes
+            Next i_Catastrophe
         End If
         If ZI.g_bool_ICE = True Then
             Dim dt_Inbreeding As DataTable = CType(dg_Inbreeding.DataSource, DataTable)
-            Dim i_dbl_Inbreeding As Integer
-            For i_dbl_Inbreeding = 0 To dt_Inbreeding.Rows.Count - 1
-                ZI.g_al_IThreshold.Add(CastFunctions.SafeDouble(dg_Inbreeding.Item(i_dbl_Inbreeding, 1)))
-                ZI.g_al_ISex.Add(CastFunctions.SafeString(dg_Inbreeding.Item(i_dbl_Inbreeding, 2)))
-                ZI.g_al_IMinAge.Add(CastFunctions.SafeInteger(dg_Inbreeding.Item(i_dbl_Inbreeding, 3)))
-                ZI.g_al_IMaxAge.Add(CastFunctions.SafeInteger(dg_Inbreeding.Item(i_dbl_Inbreeding, 4)))
+            Dim i_Inbreeding As Integer
+            For i_Inbreeding = 0 To dt_Inbreeding.Rows.Count - 1
+                ZI.g_al_IThreshold.Add(CastFunctions.SafeDouble(dg_Inbreeding.Item(i_Inbreeding, 1)))
+                ZI.g_al_ISex.Add(CastFunctions.SafeString(dg_Inbreeding.Item(i_Inbreeding, 2)))
+                ZI.g_al_IMinAge.Add(CastFunctions.SafeInteger(dg_Inbreeding.Item(i_Inbreeding, 3)))
+                ZI.g_al_IMaxAge.Add(CastFunctions.SafeInteger(dg_Inbreeding.Item(i_Inbreeding, 4)))
 
-                Dim s_MortFert As String = CastFunctions.SafeString(dg_Inbreeding.Item(i_dbl_Inbreeding, 7))
-                Dim d_MortFert As Double = CastFunctions.SafeDouble(dg_Inbreeding.Item(i_dbl_Inbreeding, 8))
+                Dim s_MortFert As String = CastFunctions.SafeString(dg_Inbreeding.Item(i_Inbreeding, 7))
+                Dim d_MortFert As Double = CastFunctions.SafeDouble(dg_Inbreeding.Item(i_Inbreeding, 8))
                 If s_MortFert = "Mortality" Then
                     ZI.g_al_IQx.Add(d_MortFert)
                     ' Same pairing rule as catastrophes. A 777 entry keeps IQx and IPB aligned row
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                     ZI.g_al_IPB.Add(d_MortFert)
                 End If
 
-            Next i_dbl_Inbreeding
+            Next i_Inbreeding
         End If
         If ZI.g_bool_Resi = True Then GetSpecimensInTop2Insts(ZI)
 
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     Private Sub RunDeterministic()
         IProgressBar_SetText("Deterministic Run")
-        ch_Run.ClearData(CType(&H4000000, SoftwareFX.ChartFX.ClearDataFlag))
+        ch_Run.ClearData(SoftwareFX.ChartFX.ClearDataFlag.AllData)
         Dim ZI As ZooRiskInput = NewZI(bool_Resi:=False)
         Dim DM As New DeterministicModeler(ZI)
         DM.DeterministicModelRoutines(ch_Run, Me)
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     Private Sub RunStochastic()
         IProgressBar_SetText("Stochastic Run")
-        ch_Run.ClearData(CType(&H4000000, SoftwareFX.ChartFX.ClearDataFlag))
+        ch_Run.ClearData(SoftwareFX.ChartFX.ClearDataFlag.AllData)
         Dim ZI As ZooRiskInput = NewZI(bool_Resi:=False)
         Dim SM As New StochasticModeler(StochasticModeler.Modes.UserDefinedYears, ZI)
         ModelStochastic(SM)
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     Private Sub RunRisk()
         IProgressBar_SetText("Risk Run")
-        ch_Run.ClearData(CType(&H4000000, SoftwareFX.ChartFX.ClearDataFlag))
+        ch_Run.ClearData(SoftwareFX.ChartFX.ClearDataFlag.AllData)
         Dim ZI As ZooRiskInput = NewZI(bool_Resi:=False)
         ' The risk run always computes genetics, because IUCNScore_GD reads MeanGD. It also always
         ' uses a zero extinction threshold, whatever the model settings say.
@@ -393,10 +393,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     Private Sub IUCNScore_MSG(ByVal ZI As ZooRiskInput)
 
-        Dim i_BreedMinMale As Integer = CInt(ZI.GetSmallestMaleBreedAgeClass)
-        Dim i_BreedMaxMale As Integer = CInt(ZI.GetLargestMaleBreedAgeClass)
-        Dim i_BreedMinFemale As Integer = CInt(ZI.GetSmallestFemaleBreedAgeClass)
-        Dim i_BreedMaxFemale As Integer = CInt(ZI.GetLargestFemaleBreedAgeClass)
+        Dim i_BreedMinMale As Integer = ZI.GetSmallestMaleBreedAgeClass
+        Dim i_BreedMaxMale As Integer = ZI.GetLargestMaleBreedAgeClass
+        Dim i_BreedMinFemale As Integer = ZI.GetSmallestFemaleBreedAgeClass
+        Dim i_BreedMaxFemale As Integer = ZI.GetLargestFemaleBreedAgeClass
 
         Dim al_Male As New ArrayList
         Dim al_Female As New ArrayList
@@ -467,10 +467,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     Private Sub IUCNScore_BAA(ByVal ZI As ZooRiskInput)
 
-        Dim i_BreedMinMale As Integer = CInt(ZI.GetSmallestMaleBreedAgeClass)
-        Dim i_BreedMaxMale As Integer = CInt(ZI.GetLargestMaleBreedAgeClass)
-        Dim i_BreedMinFemale As Integer = CInt(ZI.GetSmallestFemaleBreedAgeClass)
-        Dim i_BreedMaxFemale As Integer = CInt(ZI.GetLargestFemaleBreedAgeClass)
+        Dim i_BreedMinMale As Integer = ZI.GetSmallestMaleBreedAgeClass
+        Dim i_BreedMaxMale As Integer = ZI.GetLargestMaleBreedAgeClass
+        Dim i_BreedMinFemale As Integer = ZI.GetSmallestFemaleBreedAgeClass
+        Dim i_BreedMaxFemale As Integer = ZI.GetLargestFemaleBreedAgeClass
 
         Dim i_MaleBABR As Integer = CountBreedingAgeAnimals(i_SmallestBreedAge:=i_BreedMinMale, i_LargestBreedAge:=i_BreedMaxMale, al_AtRiskSexAge:=SD.g_al_AtRiskMaleAge)
         Dim i_FemaleBABR As Integer = CountBreedingAgeAnimals(i_SmallestBreedAge:=i_BreedMinFemale, i_LargestBreedAge:=i_BreedMaxFemale, al_AtRiskSexAge:=SD.g_al_AtRiskFemaleAge)
@@ -509,21 +509,21 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     End Function
 
     Private Sub IUCNScore_PRLG()
-        Dim d_BasedOn As Double
-        Dim i_RiskAge As Integer
-        LoadSetup_RISK(i_RiskAge, d_BasedOn)
+        Dim d_GenerationLength As Double
+        Dim i_DistinctPairs As Integer
+        LoadSetup_RISK(i_DistinctPairs, d_GenerationLength)
         ' Bands for the value shown as pairs reproducing: 0–2 is CRITICAL, 3–5 ENDANGERED, 6–9
         ' VULNERABLE, and everything else falls to LOW RISK.
-        If i_RiskAge >= 0 And i_RiskAge < 3 Then
+        If i_DistinctPairs >= 0 And i_DistinctPairs < 3 Then
             dg_RiskResults.Item(3, 2) = "CRITICAL"
-        ElseIf i_RiskAge >= 3 And i_RiskAge < 6 Then
+        ElseIf i_DistinctPairs >= 3 And i_DistinctPairs < 6 Then
             dg_RiskResults.Item(3, 2) = "ENDANGERED"
-        ElseIf i_RiskAge >= 6 And i_RiskAge < 10 Then
+        ElseIf i_DistinctPairs >= 6 And i_DistinctPairs < 10 Then
             dg_RiskResults.Item(3, 2) = "VULNERABLE"
         Else
             dg_RiskResults.Item(3, 2) = "LOW RISK"
         End If
-        dg_RiskResults.Item(3, 1) = i_RiskAge & " pairs reproducing " & vbCrLf & "in the last generation " & vbCrLf & "(T = " & AesthicRounder(d_BasedOn) & " years)"
+        dg_RiskResults.Item(3, 1) = i_DistinctPairs & " pairs reproducing " & vbCrLf & "in the last generation " & vbCrLf & "(T = " & AesthicRounder(d_GenerationLength) & " years)"
     End Sub
 
     Private Sub IUCNScore_GD(ByVal SR As StochasticResults)
@@ -551,8 +551,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Dim al_Scores As New ArrayList
         Dim i As Integer
         For i = 0 To 4
-            Dim s_Score As String = CastFunctions.SafeString(dg_RiskResults.Item(i, 2))
-            al_Scores.Add(s_Score)
+            al_Scores.Add(CastFunctions.SafeString(dg_RiskResults.Item(i, 2)))
         Next i
         Me.lbl_OverallRisk.Text = "OVERALL RISK LEVEL = " & GetOveralIUCNScore(al_Scores)
 
@@ -598,7 +597,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
     Private Sub RunResilience()
         IProgressBar_SetText("Resilience Run")
-        ch_Run.ClearData(CType(&H4000000, SoftwareFX.ChartFX.ClearDataFlag))
+        ch_Run.ClearData(SoftwareFX.ChartFX.ClearDataFlag.AllData)
         Dim i_NFinal_Normal As Integer
         Dim i_NFinal_Loss As Integer
 

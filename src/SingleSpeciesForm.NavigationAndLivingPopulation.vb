@@ -31,21 +31,21 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tct_ModelParameters.SelectedTab = Me.tpg_MainParameters
             ' The Tag records the active button so that the page can be restored later.
             tct_ModelParameters.Tag = tsb_MainParameters
-            NotesMana("PARAMETERS_NOTES")
+            NotesManage("PARAMETERS_NOTES")
             tbx_Help.Text = "Use this screen to enter essential model parameters.  For Gene Diversity (GD) Threshold, enter a value that ranges from 0.0 and 1.0.  If you select to calculate genetics, ZooRisk will use this value as a benchmark for calculating various genetic metrics.  A conventional value is 0.9 (90% GD retained).  Use the Number of Years Between Pairing to indicate the number a years a breeding pair will stay together before re-pairing.  Enter a value greater than 1 for long term pairing.  See the manual for detailed instructions."
 
         ElseIf item Is tsb_TPS Then
             tsb_TPS.Checked = True
             tct_ModelParameters.SelectedTab = Me.tpg_TPS
             tct_ModelParameters.Tag = tsb_TPS
-            NotesMana("TPS_NOTES")
+            NotesManage("TPS_NOTES")
             tbx_Help.Text = "Setting the target population size can be tricky as it can be defined in many ways.  ZooRisk can simulate reaching TPS via 3 different strategies.  In trying to reach TPS as soon as possible, if your TPS is greater than your initial population size ZooRisk allows your population to have as many births as possible given biological and genetic management constraints.  If your TPS is less than your initial population size, ZooRisk will not allow any births.  Note that this strategy may lead to some undesired age structures.  The other two options allow you to reach TPS within a given timeframe or by controlling the number of births.  See the manual for detailed instructions."
 
         ElseIf item Is tsb_GeneticManagement Then
             tsb_GeneticManagement.Checked = True
             tct_ModelParameters.SelectedTab = Me.tpg_GeneticManagement
             tct_ModelParameters.Tag = tsb_GeneticManagement
-            NotesMana("GM_NOTES")
+            NotesManage("GM_NOTES")
             tbx_Help.Text = "You can select one or multiple genetic management options.  See the manual for detailed instructions."
             ' Built on each visit so the age limits reflect the current male and female data
             ' tables.
@@ -55,21 +55,21 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tsb_ImportExport.Checked = True
             tct_ModelParameters.SelectedTab = Me.tpg_ImportExport
             tct_ModelParameters.Tag = tsb_ImportExport
-            NotesMana("IMPORTEXPORT_NOTES")
+            NotesManage("IMPORTEXPORT_NOTES")
             tbx_Help.Text = "An Importation event will bring a specific number of unrelated individuals of the designated sex and age into the population in the specified year.  An Export simple event will select the specific number of individuals of the designated sex and age classes to export in the specified year.  An Export threshold will select the 'extra' individuals (i.e., individuals that exceed the # that you specified in the # of individuals/threshold column) of the designated sex and age to export in the specified year.  You can only set a Genetic Strategy for Exports.  See the manual for detailed instructions."
 
         ElseIf item Is tsb_Catastrophes Then
             tsb_Catastrophes.Checked = True
             tct_ModelParameters.SelectedTab = Me.tpg_Catastrophes
             tct_ModelParameters.Tag = tsb_Catastrophes
-            NotesMana("CATASTROPHES_NOTES")
+            NotesManage("CATASTROPHES_NOTES")
             tbx_Help.Text = "See the manual for detailed instructions."
 
         ElseIf item Is tsb_Inbreeding Then
             tsb_Inbreeding.Checked = True
             tct_ModelParameters.SelectedTab = Me.tpg_Inbreeding
             tct_ModelParameters.Tag = tsb_Inbreeding
-            NotesMana("INBREEDING_NOTES")
+            NotesManage("INBREEDING_NOTES")
             tbx_Help.Text = "See the manual for detailed instructions."
 
         End If
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tsb_ResultGraphs.Checked = True
             tct_Results.SelectedTab = Me.tpg_ResultGraphs
             tct_Results.Tag = tsb_ResultGraphs
-            NotesMana("GRAPHS_NOTES")
+            NotesManage("GRAPHS_NOTES")
             tbx_Help.Text = "Select scenarios to graph by using the menu in the upper left.  Select variables to graph by using the menus on the lower left and clicking on the variable to graph.  You can graph multiple scenarios and multiple variables on a single graph.  You can edit the presentation of your graph with the axes label tools below the graph, the tools at the top of the graph window, and by right clicking on the axes, graph values, or graph area."
 
         ElseIf item Is tsb_ResultTables Then
@@ -110,28 +110,28 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tsb_RiskResults.Checked = True
             tct_Results.SelectedTab = Me.tpg_RiskResults
             tct_Results.Tag = tsb_RiskResults
-            NotesMana("RISK_NOTES")
+            NotesManage("RISK_NOTES")
             tbx_Help.Text = "The overall risk level for your population, which is equal to the most severe score in the five risk tests, is displayed across the top of the table.  In the table, the left column displays a description of each of the five Risk Tests.  The light blue columns display the risk results and risk categories obtained from the model risk simulations for your population.  The remaining four columns display the cutoffs for each risk category for all five tests.  The cell is highlighted (red for critical, orange for endangered, yellow for vulnerable, and green for low risk), if the results for your population are within the range for that risk category."
 
         ElseIf item Is tsb_ComparativeRiskResults Then
             tsb_ComparativeRiskResults.Checked = True
             tct_Results.SelectedTab = Me.tpg_ComparativeRiskResults
             tct_Results.Tag = tsb_ComparativeRiskResults
-            NotesMana("COMPRISK_NOTES")
+            NotesManage("COMPRISK_NOTES")
             tbx_Help.Text = "The Comparative Results table gives a summary of the risk results for each scenario for quick comparison; for more details on each scenario’s results, look at the Risk Results tab."
 
         ElseIf item Is tsb_ResilienceResults Then
             tsb_ResilienceResults.Checked = True
             tct_Results.SelectedTab = Me.tpg_ResilienceResults
             tct_Results.Tag = tsb_ResilienceResults
-            NotesMana("RESILIENCE_NOTES")
+            NotesManage("RESILIENCE_NOTES")
             tbx_Help.Text = "See the manual for detailed instructions."
 
         ElseIf item Is tsb_AgePyramidGraphs Then
             tsb_AgePyramidGraphs.Checked = True
             tct_Results.SelectedTab = Me.tpg_AgePyramidGraphs
             tct_Results.Tag = tsb_AgePyramidGraphs
-            NotesMana("AGEPYRAMIDGRAPHS_NOTES")
+            NotesManage("AGEPYRAMIDGRAPHS_NOTES")
             tbx_Help.Text = "These graphs allow you to view the structure of the projected future population.  The graph and table display a future year’s mean structure.(i.e., the mean number of individuals in an age/sex class across all extant iterations)  The age pyramid displays the mean number of males (blue) and females (red) of each age in your projected population."
 
         End If
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tsb_DemSummary.Checked = True
             tct_ResultTables.SelectedTab = Me.tpg_DemSummary
             tct_ResultTables.Tag = tsb_DemSummary
-            NotesMana("DEMSUMMARY_NOTES")
+            NotesManage("DEMSUMMARY_NOTES")
             tbx_Help.Text = "DEMOGRAPHIC SUMMARY TABLE DEFINITIONS" & vbCrLf &
                 "Lambda Det: The mean population growth rate over the projected number of years, calculated from the deterministic model run." & vbCrLf &
                 "Lambda Stoch, SD (Lambda Stoch): The mean and SD of each iteration's population growth rate from all stochastic model runs.  Each iteration's growth rate is calculated as the geometric mean of each years' annual lambda (Nt+1/Nt), which is only calculated when N>0." & vbCrLf &
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tsb_GenSummary.Checked = True
             tct_ResultTables.SelectedTab = Me.tpg_GenSummary
             tct_ResultTables.Tag = tsb_GenSummary
-            NotesMana("GENSUMMARY_NOTES")
+            NotesManage("GENSUMMARY_NOTES")
             tbx_Help.Text = "GENETIC SUMMARY TABLE DEFINITIONS" & vbCrLf &
                 "GD initial: The population's starting gene diversity, a measure of the genetic variation retained in your population relative to the founding or baseline population that started your studbook.  The calculated GD is based on the Included Individuals table." & vbCrLf &
                 "GD final, SD (GD final): The mean and standard deviation of the final gene diversity across all iterations, which is only calculated when N>0." & vbCrLf &
@@ -187,14 +187,14 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tsb_DemDetails.Checked = True
             tct_ResultTables.SelectedTab = Me.tpg_DemDetails
             tct_ResultTables.Tag = tsb_DemDetails
-            NotesMana("DEMDETAILS_NOTES")
+            NotesManage("DEMDETAILS_NOTES")
             tbx_Help.Text = "The Detailed Results table gives the annual mean values for various model parameters; these values are averaged across all extant model iterations for a given year."
 
         ElseIf item Is tsb_GenDetails Then
             tsb_GenDetails.Checked = True
             tct_ResultTables.SelectedTab = Me.tpg_GenDetails
             tct_ResultTables.Tag = tsb_GenDetails
-            NotesMana("GENDETAILS_NOTES")
+            NotesManage("GENDETAILS_NOTES")
             tbx_Help.Text = "The Detailed Results table gives the annual mean values for various model parameters; these values are averaged across all extant model iterations for a given year."
 
         End If
@@ -222,14 +222,14 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             tsb_SM_Manager.Checked = True
             tct_ScenarioManager.SelectedTab = Me.tpg_SM_Manager
             tct_ScenarioManager.Tag = tsb_SM_Manager
-            NotesMana("SMANAGER_NOTES")
+            NotesManage("SMANAGER_NOTES")
             tbx_Help.Text = "The current scenario is displayed on the title bar at the top after the project name.  Click on the gray cell to the left of the scenario name to highlight a scenario.  You may run checked simulations for multiple scenarios from this screen.  Highlight multiple scenarios using the control or shift keys."
 
         ElseIf item Is tsb_SM_Sensitivity Then
             tsb_SM_Sensitivity.Checked = True
             tct_ScenarioManager.SelectedTab = Me.tpg_SM_Sensitivity
             tct_ScenarioManager.Tag = tsb_SM_Sensitivity
-            NotesMana("SANALYSIS_NOTES")
+            NotesManage("SANALYSIS_NOTES")
             tbx_Help.Text = "Sensitivity analysis is an advanced modeling option.  See the manual for detailed instructions."
 
         End If
@@ -559,12 +559,12 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         Dim dt_MaleData As DataTable = CType(dg_ModelMaleData.DataSource, DataTable)
 
-        Dim i_RowCount As Integer = dt_MaleData.Rows.Count - 1
+        Dim i_LastAgeClass As Integer = dt_MaleData.Rows.Count - 1
         Dim i_AC As Integer
         ' Adds one row for each age class from the current row count up to and including the new
         ' total. For example, 11 rows (classes 0 to 10) and a new total of 15 add classes 11
         ' through 15. Only the last new class gets 1 in column 1, and the others get 0.
-        For i_AC = i_RowCount + 1 To i_NewAC
+        For i_AC = i_LastAgeClass + 1 To i_NewAC
             Dim newRow As DataRow = dt_MaleData.NewRow
             newRow(0) = i_AC
             If i_AC = i_NewAC Then newRow(1) = 1 Else newRow(1) = 0
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         SaveAll()
         ' Passes the last age class index from before the rows were added.
-        MsgInf("Male Data Table", Messages.AgeClassAdded(i_RowCount))
+        MsgInf("Male Data Table", Messages.AgeClassAdded(i_LastAgeClass))
     End Sub
 
     Private Sub btn_AdjustFemaleAC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_AdjustFemaleAC.Click
@@ -600,11 +600,11 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         Dim dt_FemaleData As DataTable = CType(dg_ModelFemaleData.DataSource, DataTable)
 
-        Dim i_RowCount As Integer = dt_FemaleData.Rows.Count - 1
+        Dim i_LastAgeClass As Integer = dt_FemaleData.Rows.Count - 1
         Dim i_AC As Integer
         ' Same extension rule as the male table: rows are added up to and including the new total,
         ' and only the final class gets 1 in column 1.
-        For i_AC = i_RowCount + 1 To i_NewAC
+        For i_AC = i_LastAgeClass + 1 To i_NewAC
             Dim newRow As DataRow = dt_FemaleData.NewRow
             newRow(0) = i_AC
             If i_AC = i_NewAC Then newRow(1) = 1 Else newRow(1) = 0
@@ -615,7 +615,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         Next
         SaveAll()
 
-        MsgInf("Female Data Table", Messages.AgeClassAdded(i_RowCount))
+        MsgInf("Female Data Table", Messages.AgeClassAdded(i_LastAgeClass))
     End Sub
 
 End Class

@@ -116,15 +116,15 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             dr1 = dt.NewRow()
             ' Cells are written by position, so these indexes follow the order the columns were
             ' added above. Reordering the Columns.Add calls shifts every value.
-            dr1(0) = CObj(i + 1)
-            dr1(1) = CObj(0)
-            dr1(2) = CObj("")
-            dr1(3) = CObj(0)
-            dr1(4) = CObj(0)
-            dr1(5) = CObj("")
-            dr1(6) = CObj("")
-            dr1(7) = CObj("")
-            dr1(8) = CObj(0)
+            dr1(0) = i + 1
+            dr1(1) = 0
+            dr1(2) = ""
+            dr1(3) = 0
+            dr1(4) = 0
+            dr1(5) = ""
+            dr1(6) = ""
+            dr1(7) = ""
+            dr1(8) = 0
             dt.Rows.Add(dr1)
         Next
 
@@ -235,15 +235,15 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         For i = 0 To i_NumbRows
             dr1 = dt.NewRow()
             ' Positional writes follow the Columns.Add order above.
-            dr1(0) = CObj(i + 1)
-            dr1(1) = CObj(0)
-            dr1(2) = CObj("")
-            dr1(3) = CObj(0)
-            dr1(4) = CObj(0)
-            dr1(5) = CObj("")
-            dr1(6) = CObj("")
-            dr1(7) = CObj("")
-            dr1(8) = CObj(0)
+            dr1(0) = i + 1
+            dr1(1) = 0
+            dr1(2) = ""
+            dr1(3) = 0
+            dr1(4) = 0
+            dr1(5) = ""
+            dr1(6) = ""
+            dr1(7) = ""
+            dr1(8) = 0
             dt.Rows.Add(dr1)
         Next
 
@@ -331,28 +331,28 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         For i = 0 To cmbx_APGScenSelect.Items.Count - 1
             ' The combo text is both the column header and the key every loader reads for this
             ' scenario.
-            Dim LS_FILE As String = CType(cmbx_APGScenSelect.Items(i), String)
+            Dim str_Scen As String = CType(cmbx_APGScenSelect.Items(i), String)
 
             Dim NumbYears As Integer = 0
             Dim NumbRuns As Integer = 0
-            LoadSetup_SETTINGS(LS_FILE, NumbYears, NumbRuns)
+            LoadSetup_SETTINGS(str_Scen, NumbYears, NumbRuns)
 
-            Dim i_STOCH As String = Nothing
-            Dim i_SDLAMBDA As String = Nothing
-            LoadSetup_OPTIONS(LS_FILE, i_STOCH, i_SDLAMBDA)
+            Dim str_MO_Genetics As String = Nothing
+            Dim str_MO_Stdev As String = Nothing
+            LoadSetup_OPTIONS(str_Scen, str_MO_Genetics, str_MO_Stdev)
 
             Dim Lambda_det As Double = 0.0
-            LoadDeterministic_DET_STATS(Lambda_det, LS_FILE)
+            LoadDeterministic_DET_STATS(Lambda_det, str_Scen)
 
             Dim DEM_STATS() As Double = Nothing
-            LoadStochastic_DEM_STATS(DEM_STATS, LS_FILE)
+            LoadStochastic_DEM_STATS(DEM_STATS, str_Scen)
 
-            Dim P_Nend50 As Integer = 0
+            Dim i_NInitial As Integer = 0
             Dim N_final As Double = 0.0
-            NFinder(LS_FILE, P_Nend50, N_final)
+            NFinder(str_Scen, i_NInitial, N_final)
 
             Dim SD_N_final As Double = 0.0
-            SDNFinalFinder(LS_FILE, SD_N_final)
+            SDNFinalFinder(str_Scen, SD_N_final)
 
             dg_DemSummary.Item(0, i + 1) = NumbYears
             dg_DemSummary.Item(1, i + 1) = NumbRuns
@@ -361,12 +361,12 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             ' eight values.
             dg_DemSummary.Item(3, i + 1) = StringFunctions.AesthicRounder(DEM_STATS(0))
             dg_DemSummary.Item(4, i + 1) = StringFunctions.AesthicRounder(DEM_STATS(1))
-            dg_DemSummary.Item(5, i + 1) = P_Nend50
+            dg_DemSummary.Item(5, i + 1) = i_NInitial
             dg_DemSummary.Item(6, i + 1) = StringFunctions.AesthicRounder(N_final)
             ' "---" stays unless the SD option is exactly "ON"; the comparison is case-sensitive.
             dg_DemSummary.Item(7, i + 1) = "---"
 
-            If i_SDLAMBDA = "ON" Then
+            If str_MO_Stdev = "ON" Then
                 dg_DemSummary.Item(7, i + 1) = StringFunctions.AesthicRounder(SD_N_final)
             End If
             dg_DemSummary.Item(8, i + 1) = StringFunctions.AesthicRounder(DEM_STATS(2))
@@ -448,39 +448,39 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         ' All values are loaded for every scenario, even when the stochastic option turns out to
         ' be off.
         For i = 0 To cmbx_APGScenSelect.Items.Count - 1
-            Dim LS_FILE As String = CType(cmbx_APGScenSelect.Items(i), String)
+            Dim str_Scen As String = CType(cmbx_APGScenSelect.Items(i), String)
 
             Dim NumbYears As Integer = 0
             Dim NumbRuns As Integer = 0
-            LoadSetup_SETTINGS(LS_FILE, NumbYears, NumbRuns)
+            LoadSetup_SETTINGS(str_Scen, NumbYears, NumbRuns)
 
-            Dim i_STOCH As String = Nothing
-            Dim i_SDLAMBDA As String = Nothing
-            LoadSetup_OPTIONS(LS_FILE, i_STOCH, i_SDLAMBDA)
+            Dim str_MO_Genetics As String = Nothing
+            Dim str_MO_Stdev As String = Nothing
+            LoadSetup_OPTIONS(str_Scen, str_MO_Genetics, str_MO_Stdev)
 
             Dim GEN_STATS As Double() = Nothing
-            LoadStochastic_GEN_STATS(GEN_STATS, LS_FILE)
+            LoadStochastic_GEN_STATS(GEN_STATS, str_Scen)
 
             Dim Initial_GD As Double = 0.0
             Dim FinalGD As Double = 0.0
-            GDFinder(LS_FILE, Initial_GD, FinalGD)
+            GDFinder(str_Scen, Initial_GD, FinalGD)
 
             Dim SD_GD_final As Double = 0.0
-            SDGDFinalFinder(LS_FILE, SD_GD_final)
+            SDGDFinalFinder(str_Scen, SD_GD_final)
 
             Dim Initial_KI As Double = 0.0
             Dim FinalKI As Double = 0.0
-            KIFinder(LS_FILE, Initial_KI, FinalKI)
+            KIFinder(str_Scen, Initial_KI, FinalKI)
 
             Dim SD_KI_final As Double = 0.0
-            SDKIFinalFinder(LS_FILE, SD_KI_final)
+            SDKIFinalFinder(str_Scen, SD_KI_final)
 
             Dim InitialIce As Double = 0.0
             Dim FinalIce As Double = 0.0
-            ICEFinder(LS_FILE, InitialIce, FinalIce)
+            ICEFinder(str_Scen, InitialIce, FinalIce)
 
             Dim SD_Ice_final As Double = 0.0
-            SDICEFinalFinder(LS_FILE, SD_Ice_final)
+            SDICEFinalFinder(str_Scen, SD_Ice_final)
 
             dg_GenSummary.Item(0, i + 1) = NumbYears
             dg_GenSummary.Item(1, i + 1) = NumbRuns
@@ -502,11 +502,11 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
             ' GEN_STATS is indexed only inside this branch, so it needs at least three values only
             ' when the option is exactly "ON".
-            If i_STOCH = "ON" Then
+            If str_MO_Genetics = "ON" Then
                 dg_GenSummary.Item(2, i + 1) = StringFunctions.AesthicRounder(Initial_GD)
                 dg_GenSummary.Item(3, i + 1) = StringFunctions.AesthicRounder(FinalGD)
                 ' Each SD row needs both the stochastic and the SD options to be "ON".
-                If i_SDLAMBDA = "ON" Then
+                If str_MO_Stdev = "ON" Then
                     dg_GenSummary.Item(4, i + 1) = StringFunctions.AesthicRounder(SD_GD_final)
                 End If
                 dg_GenSummary.Item(5, i + 1) = StringFunctions.AesthicRounder(GEN_STATS(0))
@@ -516,12 +516,12 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
                 dg_GenSummary.Item(8, i + 1) = StringFunctions.AesthicRounder(Initial_KI)
                 dg_GenSummary.Item(9, i + 1) = StringFunctions.AesthicRounder(FinalKI)
-                If i_SDLAMBDA = "ON" Then
+                If str_MO_Stdev = "ON" Then
                     dg_GenSummary.Item(10, i + 1) = StringFunctions.AesthicRounder(SD_KI_final)
                 End If
                 dg_GenSummary.Item(11, i + 1) = StringFunctions.AesthicRounder(InitialIce)
                 dg_GenSummary.Item(12, i + 1) = StringFunctions.AesthicRounder(FinalIce)
-                If i_SDLAMBDA = "ON" Then
+                If str_MO_Stdev = "ON" Then
                     dg_GenSummary.Item(13, i + 1) = StringFunctions.AesthicRounder(SD_Ice_final)
                 End If
             End If

@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
 #Region "Age Pyramid"
 
-    Private Sub cmbx_SelectScenAPG_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbx_APGScenSelect.SelectedIndexChanged
+    Private Sub cmbx_APGScenSelect_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbx_APGScenSelect.SelectedIndexChanged
         AgePyramidGraphCreate()
     End Sub
     'Go back one year, check the graph
@@ -434,10 +434,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     'Graph the age pyramid
     Private Sub AgePyramidGraphCreate()
         Dim str_APGScen As String
-        Dim al_MaleAgeProp, al_FemaleAgeProp As Double(,)
+        Dim a_MaleAgeProp, a_FemaleAgeProp As Double(,)
         Dim dbl_MaleMaxValue, dbl_FemaleMaxValue As Double
         Dim i_APGYear, i_LargestFemaleAgeClass, i_LargestMaleAgeClass, i_FAge, i_MAge, _
-        i_LargestAgeClass, i_FemaleYears As Integer
+        i_LargestAgeClass, i_NumYears As Integer
 
         'Get information based on the selected model scenario
         str_APGScen = cmbx_APGScenSelect.Text
@@ -448,21 +448,21 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         'Load stochastic to check for the largets values
         dbl_MaleMaxValue = 0.0#
         dbl_FemaleMaxValue = 0.0#
-        al_MaleAgeProp = LoadStochastic_MALE_AGEP(str_APGScen)
-        al_FemaleAgeProp = LoadStochastic_FEMALE_AGEP(str_APGScen)
-        If IsObject(al_MaleAgeProp) Then
+        a_MaleAgeProp = LoadStochastic_MALE_AGEP(str_APGScen)
+        a_FemaleAgeProp = LoadStochastic_FEMALE_AGEP(str_APGScen)
+        If IsObject(a_MaleAgeProp) Then
             ' Dimension 0 is the year and dimension 1 is the age class, matching the (year, age)
             ' indexing below.
-            For i_MAge = 0 To al_MaleAgeProp.GetLength(0) - 1
-                For i_FAge = 0 To al_MaleAgeProp.GetLength(1) - 1
-                    dbl_MaleMaxValue = Max(dbl_MaleMaxValue, al_MaleAgeProp(i_MAge, i_FAge))
+            For i_MAge = 0 To a_MaleAgeProp.GetLength(0) - 1
+                For i_FAge = 0 To a_MaleAgeProp.GetLength(1) - 1
+                    dbl_MaleMaxValue = Max(dbl_MaleMaxValue, a_MaleAgeProp(i_MAge, i_FAge))
                 Next
             Next
         End If
-        If IsObject(al_FemaleAgeProp) Then
-            For i_MAge = 0 To al_FemaleAgeProp.GetLength(0) - 1
-                For i_FAge = 0 To al_FemaleAgeProp.GetLength(1) - 1
-                    dbl_FemaleMaxValue = Max(dbl_FemaleMaxValue, al_FemaleAgeProp(i_MAge, i_FAge))
+        If IsObject(a_FemaleAgeProp) Then
+            For i_MAge = 0 To a_FemaleAgeProp.GetLength(0) - 1
+                For i_FAge = 0 To a_FemaleAgeProp.GetLength(1) - 1
+                    dbl_FemaleMaxValue = Max(dbl_FemaleMaxValue, a_FemaleAgeProp(i_MAge, i_FAge))
                 Next
             Next
         End If
@@ -471,17 +471,17 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             dg_AgePyramid_Copy()
         Else
             'If model does not exist, stop function
-            If al_MaleAgeProp Is Nothing Or al_FemaleAgeProp Is Nothing Then
+            If a_MaleAgeProp Is Nothing Or a_FemaleAgeProp Is Nothing Then
                 MsgExc("Age Pyramid Graph", "You can not graph a model Age Pyramid for the selected scenario.")
                 Exit Sub
             ElseIf i_APGYear < 0 Then
                 MsgExc("Age Pyramid Graph", "You have chosen a year that is smaller than zero.")
                 Exit Sub
             Else
-                i_FemaleYears = LoadSetup_SETTINGS_Years(str_APGScen)
+                i_NumYears = LoadSetup_SETTINGS_Years(str_APGScen)
                 ' Valid years run from 0 to the modeled number of years inclusive, so the first
                 ' dimension must hold Years + 1 rows.
-                If i_APGYear > i_FemaleYears Then
+                If i_APGYear > i_NumYears Then
                     MsgExc("Age Pyramid Graph", "You have chosen a year that is larger than the number of modeled years for the selected scenario.")
                     Exit Sub
                 Else
@@ -492,10 +492,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
                     'Establish number of male and female for the given year
                     For i_MAge = 0 To i_LargestMaleAgeClass
-                        dg_AgePyramidGraph.Item(i_MAge, 1) = StringFunctions.AesthicRounder(al_MaleAgeProp(i_APGYear, i_MAge))
+                        dg_AgePyramidGraph.Item(i_MAge, 1) = StringFunctions.AesthicRounder(a_MaleAgeProp(i_APGYear, i_MAge))
                     Next
                     For i_FAge = 0 To i_LargestFemaleAgeClass
-                        dg_AgePyramidGraph.Item(i_FAge, 2) = StringFunctions.AesthicRounder(al_FemaleAgeProp(i_APGYear, i_FAge))
+                        dg_AgePyramidGraph.Item(i_FAge, 2) = StringFunctions.AesthicRounder(a_FemaleAgeProp(i_APGYear, i_FAge))
                     Next
                 End If
             End If
@@ -505,23 +505,23 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     End Sub
 
     Private Sub AgePyramidGraphUpdate(ByVal str_APGScen As String, ByVal i_APGYear As Integer, ByVal i_LargestMaleAgeClass As Integer, ByVal i_LargestFemaleAgeClass As Integer, ByVal dbl_MaleMaxValue As Double, ByVal dbl_FemaleMaxValue As Double)
-        Dim dbl_MaleNStdv, dbl_FemaleNStdv, dbl_TotalNStdv As Double
+        Dim dbl_MaleN, dbl_FemaleN, dbl_TotalN As Double
 
-        dbl_MaleNStdv = 0.0#
-        dbl_FemaleNStdv = 0.0#
-        dbl_TotalNStdv = 0.0#
+        dbl_MaleN = 0.0#
+        dbl_FemaleN = 0.0#
+        dbl_TotalN = 0.0#
 
-        dg_AP_CalculateCommon(dg_AgePyramidGraph, i_LargestMaleAgeClass, i_LargestFemaleAgeClass, dbl_MaleNStdv, dbl_FemaleNStdv, dbl_TotalNStdv)
+        dg_AP_CalculateCommon(dg_AgePyramidGraph, i_LargestMaleAgeClass, i_LargestFemaleAgeClass, dbl_MaleN, dbl_FemaleN, dbl_TotalN)
 
         'Input Legend Description
         If i_APGYear = 0 Then
-            tbx_AgePyramidGraph.Text = "Male N: " & dbl_MaleNStdv & _
-                ControlChars.NewLine & "Female N: " & dbl_FemaleNStdv & _
-                ControlChars.NewLine & "Total N: " & dbl_TotalNStdv
+            tbx_AgePyramidGraph.Text = "Male N: " & dbl_MaleN & _
+                ControlChars.NewLine & "Female N: " & dbl_FemaleN & _
+                ControlChars.NewLine & "Total N: " & dbl_TotalN
         Else
-            tbx_AgePyramidGraph.Text = "Mean Male N: " & StringFunctions.AesthicRounder(dbl_MaleNStdv) & _
-                ControlChars.NewLine & "Mean Female N: " & StringFunctions.AesthicRounder(dbl_FemaleNStdv) & _
-                ControlChars.NewLine & "Mean Total N: " & StringFunctions.AesthicRounder(dbl_TotalNStdv)
+            tbx_AgePyramidGraph.Text = "Mean Male N: " & StringFunctions.AesthicRounder(dbl_MaleN) & _
+                ControlChars.NewLine & "Mean Female N: " & StringFunctions.AesthicRounder(dbl_FemaleN) & _
+                ControlChars.NewLine & "Mean Total N: " & StringFunctions.AesthicRounder(dbl_TotalN)
         End If
         lbl_APGChart.Text = "Displayed Scenario: " & str_APGScen & " Displayed Year: " & CStr(i_APGYear)
 

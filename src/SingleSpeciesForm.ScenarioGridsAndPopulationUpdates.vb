@@ -737,31 +737,31 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
 
     ''' <summary>
-    ''' Reads the year from column 0 and the offspring value from column 1 of each model row.
+    ''' Reads the offspring count from column 0 and the frequency from column 1 of each model row.
     ''' </summary>
     Private Function CalculateANO() As Double
         Dim dt_Table As DataTable = CType(dg_ModelOffspring.DataSource, DataTable)
-        Dim i_Offspring As Integer
-        Dim i_ModelYear As Integer
-        Dim i_weightedOffspring As Integer = 0
-        Dim i_weightedYear As Integer = 0
+        Dim i_ScaledFreq As Integer
+        Dim i_NumOffspring As Integer
+        Dim i_FreqTotal As Integer = 0
+        Dim i_WeightedOffspringTotal As Integer = 0
 
         For i As Integer = 0 To dt_Table.Rows.Count - 1
-            ' The offspring value is scaled by 10000 and rounded with CInt, so only four decimal
+            ' The frequency is scaled by 10000 and rounded with CInt, so only four decimal
             ' places count. For example, 0.12345 becomes 1234 (CInt rounds halves to even). The
-            ' integer sums are checked, so very large years or totals raise an OverflowException.
-            i_Offspring = CInt(CastFunctions.SafeDouble(dg_ModelOffspring(i, 1)) * 10000)
-            i_ModelYear = CastFunctions.SafeInteger(dg_ModelOffspring(i, 0))
+            ' integer sums are checked, so very large counts or totals raise an OverflowException.
+            i_ScaledFreq = CInt(CastFunctions.SafeDouble(dg_ModelOffspring(i, 1)) * 10000)
+            i_NumOffspring = CastFunctions.SafeInteger(dg_ModelOffspring(i, 0))
 
-            i_weightedOffspring += i_Offspring
-            i_weightedYear += i_Offspring * i_ModelYear
+            i_FreqTotal += i_ScaledFreq
+            i_WeightedOffspringTotal += i_ScaledFreq * i_NumOffspring
         Next
 
-        ' Weighted mean model year, with each row weighted by its scaled offspring value. For
-        ' example, year 1 at 0.5 and year 2 at 0.25 give 5000 and 2500, so (5000*1 + 2500*2) /
-        ' 7500 = 1.333. If every row has zero offspring this is 0.0 / 0.0, which returns NaN
-        ' rather than throwing.
-        Return CDbl(i_weightedYear) / CDbl(i_weightedOffspring)
+        ' Weighted mean offspring count, with each row weighted by its scaled frequency. For
+        ' example, 1 offspring at 0.5 and 2 offspring at 0.25 give 5000 and 2500, so (5000*1 +
+        ' 2500*2) / 7500 = 1.333. If every row has zero frequency this is 0.0 / 0.0, which returns
+        ' NaN rather than throwing.
+        Return CDbl(i_WeightedOffspringTotal) / CDbl(i_FreqTotal)
     End Function
 
 #End Region

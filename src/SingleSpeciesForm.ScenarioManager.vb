@@ -604,32 +604,32 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     ''' </summary>
     Private Sub SA_UpdatePercent(ByVal bool_Qx As Boolean, ByVal i_AgeCounter As Integer, ByVal dbl_PercentChange As Double, ByVal dbl_OriginalValue As Double, ByVal a_Values() As ArrayList)
         Dim dbl_NewValue, dbl_Rounded As Double
-        Dim bool_InvalidValue As Boolean
+        Dim bool_ValidValue As Boolean
 
         ' For example, 0.25 with +10% gives 0.275, and with -10% gives 0.225. The result is
         ' rounded to 4 decimals.
         dbl_NewValue = dbl_OriginalValue + dbl_OriginalValue * dbl_PercentChange
         dbl_Rounded = Math.Round(dbl_NewValue, 4)
-        bool_InvalidValue = False
+        bool_ValidValue = False
         ' A True flag means the value is kept. Qx must be at least 0 and below 1, since in
         ' ModelMaleDataInvalid the first Qx of 1 requires every later age to be 0. Breeding
         ' probability must be 0 to 1, and above 0 for the largest breeding age class.
         If bool_Qx Then
             If dbl_Rounded >= 0 And dbl_Rounded < 1 Then
-                bool_InvalidValue = True
+                bool_ValidValue = True
             End If
         Else
             If i_AgeCounter = GetLargestFemaleBreedAgeClass() Then
                 If dbl_Rounded > 0 And dbl_Rounded <= 1 Then
-                    bool_InvalidValue = True
+                    bool_ValidValue = True
                 End If
             Else
                 If dbl_Rounded >= 0 And dbl_Rounded <= 1 Then
-                    bool_InvalidValue = True
+                    bool_ValidValue = True
                 End If
             End If
         End If
-        If bool_InvalidValue Then
+        If bool_ValidValue Then
             Dim arrl_Values As New ArrayList
             arrl_Values.Add(dbl_Rounded)
             a_Values(i_AgeCounter) = arrl_Values
@@ -643,32 +643,32 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     Private Sub SA_UpdateRange(ByVal bool_Qx As Boolean, ByVal i_AgeCounter As Integer, ByVal dbl_Initial As Double, ByVal dbl_Final As Double, ByVal dbl_Increment As Double, ByVal a_Values() As ArrayList)
         Dim arrl_Values As New ArrayList
         Dim dbl_Current, dbl_Rounded As Double
-        Dim bool_InvalidValue As Boolean
+        Dim bool_ValidValue As Boolean
 
         dbl_Current = dbl_Initial
         dbl_Rounded = Math.Round(dbl_Current, 4)
         ' For example, 0.1 to 0.3 by 0.1 gives 0.1, 0.2 and 0.3. Rounding to 4 decimals keeps
         ' floating error from skipping the final value.
         While dbl_Rounded <= dbl_Final
-            bool_InvalidValue = False
+            bool_ValidValue = False
             If bool_Qx Then
                 If dbl_Rounded < 1 Then
-                    bool_InvalidValue = True
+                    bool_ValidValue = True
                 End If
             Else
                 If i_AgeCounter = GetLargestFemaleBreedAgeClass() Then
                     If dbl_Rounded > 0 Then
-                        bool_InvalidValue = True
+                        bool_ValidValue = True
                     ElseIf dbl_Rounded = 0 Then
                         ' For the largest breeding age class, a zero is replaced by 0.0001, so
                         ' that age always keeps a probability above 0.
                         arrl_Values.Add(0.0001)
                     End If
                 Else
-                    bool_InvalidValue = True
+                    bool_ValidValue = True
                 End If
             End If
-            If bool_InvalidValue Then
+            If bool_ValidValue Then
                 arrl_Values.Add(dbl_Rounded)
             End If
             ' Accumulates the unrounded value so that rounding errors do not compound.

@@ -151,9 +151,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         Dim dt_Preview As DataTable = DirectCast(dg_SA_Preview.DataSource, DataTable)
         For row_Count As Integer = 0 To dt_Preview.Rows.Count - 1
-            Dim str_Name As String
-            str_Name = CastFunctions.SafeString(dg_SA_Preview.Item(row_Count, 0))
-            If NewScenarioNameInvalid(str_Name, "Sensitivity Analysis") Then Return True
+            If NewScenarioNameInvalid(CastFunctions.SafeString(dg_SA_Preview.Item(row_Count, 0)), "Sensitivity Analysis") Then Return True
         Next
 
         Return False
@@ -172,7 +170,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         End If
     End Sub
 
-    Private Sub NotesMana(ByVal str_FileName As String)
+    Private Sub NotesManage(ByVal str_FileName As String)
 
         'Manages the population of the notes
 
@@ -219,10 +217,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         'Reset the progress bar 
 
-        DirectCast(Me.pbar_Main, Control).Tag = Nothing          'Reset text
+        Me.pbar_Main.Tag = Nothing          'Reset text
         ' Clearing the Tag first and then incrementing raises ValueChanged, so the bar redraws
         ' with empty text; the value is then forced back to zero whatever the increment did.
-        DirectCast(Me, IProgressBar).Increment()      'Force value changed
+        IProgressBar_Increment()      'Force value changed
         Me.pbar_Main.Value = 0          'Reset to default
     End Sub
 
@@ -235,7 +233,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         'Set the progress bar text
 
-        DirectCast(Me.pbar_Main, Control).Tag = str_Text
+        Me.pbar_Main.Tag = str_Text
     End Sub
 
     Private Sub pbar_Main_ValueChanged(ByVal sender As Object, ByVal e As Syncfusion.Windows.Forms.Tools.ProgressBarValueChangedEventArgs) Handles pbar_Main.ValueChanged
@@ -243,10 +241,10 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 
         'Gets the string to format the progress bar with
 
-        If DirectCast(Me.pbar_Main, Control).Tag Is Nothing Then
+        If Me.pbar_Main.Tag Is Nothing Then
             cur_Text = ""
         Else
-            cur_Text = CStr(DirectCast(Me.pbar_Main, Control).Tag)
+            cur_Text = CStr(Me.pbar_Main.Tag)
         End If
 
         'Set text
@@ -261,8 +259,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
 #Region "Menu"
 
     ''' <summary>
-    ''' m_ExitOnClose defaults to False, so closing this form alone leaves the application
-    ''' running.
+    ''' m_ExitOnClose defaults to True, so closing this form exits the application unless it has
+    ''' been set to False first.
     ''' </summary>
     Private Sub SingleSpeciesForm_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
 

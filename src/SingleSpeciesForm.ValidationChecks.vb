@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     ''' </summary>
     Private Function ImportExportInvalid() As Boolean
         Dim dt As DataTable = CType(dg_ImportExport.DataSource, DataTable)
-        Dim dblAge1, dblAge2, dblNumber, dblYear As Integer
+        Dim intMinAge, intMaxAge, intNumber, intYear As Integer
         Dim strType, strStrategy, strSex As String
 
         For i As Integer = 0 To dt.Rows.Count - 1
@@ -405,9 +405,8 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 End If
             End If
 
-            ' Despite the names, these values are Integers read with SafeInteger.
-            dblNumber = SafeInteger(dg_ImportExport.Item(i, 3))
-            If dblNumber <= 0 Then
+            intNumber = SafeInteger(dg_ImportExport.Item(i, 3))
+            If intNumber <= 0 Then
                 MsgExc("Imports and Exports", Messages.OnlyPositive("# of individuals/threshold"))
                 Return True
             End If
@@ -418,28 +417,28 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 Return True
             End If
 
-            dblAge1 = SafeInteger(dg_ImportExport.Item(i, 5))
-            dblAge2 = SafeInteger(dg_ImportExport.Item(i, 6))
+            intMinAge = SafeInteger(dg_ImportExport.Item(i, 5))
+            intMaxAge = SafeInteger(dg_ImportExport.Item(i, 6))
             ' Negatives are ruled out first, then min above max. After that only the max age needs
             ' to be compared with the age class limit. A sex other than "Male" or "Female" skips
             ' the limit check.
-            If dblAge1 < 0 Or dblAge2 < 0 Then
+            If intMinAge < 0 Or intMaxAge < 0 Then
                 MsgExc("Imports and Exports", Messages.NotNegative("age"))
                 Return True
-            ElseIf dblAge1 > dblAge2 Then
+            ElseIf intMinAge > intMaxAge Then
                 MsgExc("Imports and Exports", Messages.NumberLargerNumber("a min age", "max age"))
                 Return True
-            ElseIf strSex = "Male" AndAlso dblAge2 > GetLargestMaleAgeClass() Then
+            ElseIf strSex = "Male" AndAlso intMaxAge > GetLargestMaleAgeClass() Then
                 MsgExc("Imports and Exports", Messages.AgeClassExceed(True))
                 Return True
-            ElseIf strSex = "Female" AndAlso dblAge2 > GetLargestFemaleAgeClass() Then
+            ElseIf strSex = "Female" AndAlso intMaxAge > GetLargestFemaleAgeClass() Then
                 MsgExc("Imports and Exports", Messages.AgeClassExceed(False))
                 Return True
             End If
 
-            dblYear = SafeInteger(dg_ImportExport.Item(i, 7))
+            intYear = SafeInteger(dg_ImportExport.Item(i, 7))
             ' The upper bound is read from the model years setting at the time of the check.
-            If dblYear < 1 Or dblYear > SafeInteger(dg_ModelSettings.Item(0, 1)) Then
+            If intYear < 1 Or intYear > SafeInteger(dg_ModelSettings.Item(0, 1)) Then
                 MsgExc("Imports and Exports", "The year must be between 1 and the number of model years.")
                 Return True
             End If

@@ -347,24 +347,24 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         dg_ModelSettings_Create()
         LoadFunctions.LoadSetup_SETTINGS(dg_ModelSettings)
         Dim strAgeParameters As String = Nothing
-        Dim strASRMethods As String = Nothing
-        Dim strMortalityMethod As String = Nothing
-        Dim strVariableMortality As String = Nothing
-        Dim strTransition As String = Nothing
-        Dim strTPS As String = Nothing
+        Dim strMO_ICE As String = Nothing
+        Dim strMO_Genetics As String = Nothing
+        Dim strMO_Stdev As String = Nothing
+        Dim strMO_TPS As String = Nothing
+        Dim strMO_Cat As String = Nothing
         Dim strGM As String = Nothing
         Dim strImportsExports As String = Nothing
         Dim strCatastrophe As String = Nothing
         Dim strICE As String = Nothing
-        Dim strTransitionYear As String = Nothing
-        Dim strVariablePoint As String = Nothing
-        Dim strDateNext As String = Nothing
+        Dim strMO_GM As String = Nothing
+        Dim strMO_IE As String = Nothing
+        Dim strTPSYesNo As String = Nothing
         '=========================================================
-        LoadFunctions.LoadSetup_OPTIONS(strMortalityMethod, strAgeParameters, strVariableMortality, strTransition,
-                                        strTransitionYear, strVariablePoint, strTPS, strASRMethods, strDateNext, strGM,
+        LoadFunctions.LoadSetup_OPTIONS(strMO_Genetics, strAgeParameters, strMO_Stdev, strMO_TPS,
+                                        strMO_GM, strMO_IE, strMO_Cat, strMO_ICE, strTPSYesNo, strGM,
                                         strImportsExports, strCatastrophe, strICE)
         '=========================================================
-        If strDateNext = "1" Then btn_TPSYes_Click(Nothing, Nothing) Else btn_TPSNo_Click(Nothing, Nothing)
+        If strTPSYesNo = "1" Then btn_TPSYes_Click(Nothing, Nothing) Else btn_TPSNo_Click(Nothing, Nothing)
         ' The click handlers are called directly with Nothing as sender and e, so they must not
         ' use either argument. Only "1" selects Yes; Nothing or any other value selects No.
         If strGM = "1" Then btn_GMYes_Click(Nothing, Nothing) Else btn_GMNo_Click(Nothing, Nothing)
@@ -372,17 +372,17 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         If strCatastrophe = "1" Then btn_CatYes_Click(Nothing, Nothing) Else btn_CatNo_Click(Nothing, Nothing)
         If strICE = "1" Then btn_ICEYes_Click(Nothing, Nothing) Else btn_ICENo_Click(Nothing, Nothing)
         '=========================================================
-        LoadButton(strMortalityMethod, btn_MO_Genetics)
+        LoadButton(strMO_Genetics, btn_MO_Genetics)
         ' Stored flags reach the buttons through the position in which LoadSetup_OPTIONS fills its
         ' reference arguments, not through their names. Keep the argument order and these pairings
         ' in step.
         LoadButton(strAgeParameters, btn_MO_AP)
-        LoadButton(strVariableMortality, btn_MO_Stdev)
-        LoadButton(strTransition, btn_MO_TPS)
-        LoadButton(strTransitionYear, btn_MO_GM)
-        LoadButton(strVariablePoint, btn_MO_IE)
-        LoadButton(strTPS, btn_MO_Cat)
-        LoadButton(strASRMethods, btn_MO_ICE)
+        LoadButton(strMO_Stdev, btn_MO_Stdev)
+        LoadButton(strMO_TPS, btn_MO_TPS)
+        LoadButton(strMO_GM, btn_MO_GM)
+        LoadButton(strMO_IE, btn_MO_IE)
+        LoadButton(strMO_Cat, btn_MO_Cat)
+        LoadButton(strMO_ICE, btn_MO_ICE)
     End Sub
 
     Friend Shared Sub LoadButton(ByVal str As String, ByVal btn As Button)
@@ -396,30 +396,30 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     End Sub
 
     Private Sub LoadTPS()
-        Dim strVariableMales As String = Nothing
-        Dim strVariableFemales As String = Nothing
-        Dim strVariablePoint As String = Nothing
-        LoadFunctions.LoadSetup_TPSOPTIONS(tbx_TPS, strVariableMales, strVariableFemales, strVariablePoint, tbx_TPSYears, tbx_TPSBirths)
+        Dim strTPSHard As String = Nothing
+        Dim strTPSYears As String = Nothing
+        Dim strTPSBirths As String = Nothing
+        LoadFunctions.LoadSetup_TPSOPTIONS(tbx_TPS, strTPSHard, strTPSYears, strTPSBirths, tbx_TPSYears, tbx_TPSBirths)
         '===================================================================================
-        If strVariableMales = "1" Then rbtn_TPSHard.Checked = True Else rbtn_TPSHard.Checked = False
+        If strTPSHard = "1" Then rbtn_TPSHard.Checked = True Else rbtn_TPSHard.Checked = False
         ' Each radio button is set from its own flag, and only "1" checks it.
-        If strVariableFemales = "1" Then rbtn_TPSYears.Checked = True Else rbtn_TPSYears.Checked = False
-        If strVariablePoint = "1" Then rbtn_TPSBirths.Checked = True Else rbtn_TPSBirths.Checked = False
+        If strTPSYears = "1" Then rbtn_TPSYears.Checked = True Else rbtn_TPSYears.Checked = False
+        If strTPSBirths = "1" Then rbtn_TPSBirths.Checked = True Else rbtn_TPSBirths.Checked = False
         '===================================================================================
         tbx_TPSBasis.Text = LoadFunctions.LoadSetup_TPSBASIS()
     End Sub
 
     Private Sub LoadGeneticManagement()
-        Dim strGMPopMK As String = Nothing
+        Dim strGMMK As String = Nothing
         Dim strGMKI As String = Nothing
         Dim strGMInbreeding As String = Nothing
-        Dim strGMPopICE As String = Nothing
-        LoadFunctions.LoadSetup_GMOPTIONS(strGMPopMK, strGMKI, strGMInbreeding, strGMPopICE, tbx_GM_KI, tbx_GM_ICE)
+        Dim strGMPopMK As String = Nothing
+        LoadFunctions.LoadSetup_GMOPTIONS(strGMMK, strGMKI, strGMInbreeding, strGMPopMK, tbx_GM_KI, tbx_GM_ICE)
         '===================================================================================
-        LoadButton(strGMPopMK, btn_GM_MK)
+        LoadButton(strGMMK, btn_GM_MK)
         LoadButton(strGMKI, btn_GM_KI)
         LoadButton(strGMInbreeding, btn_GM_ICE)
-        LoadButton(strGMPopICE, btn_GM_PopMK)
+        LoadButton(strGMPopMK, btn_GM_PopMK)
         UpdatePopulationStatistics()
     End Sub
 
@@ -498,18 +498,18 @@ Partial Friend NotInheritable Class SingleSpeciesForm
     ''' </summary>
     Private Sub NFinder(ByVal str_Scen As String, ByRef i_NInitial As Integer, ByRef dbl_NFinal As Double)
         'set up the arraylists
-        'this was failing for the audit test because there was no final result
+        'a scenario may have no final result
         '(it was set to 0 at the beginning of the last year)
-        Dim al_NInitial As ArrayList
-        Dim al_NFinal As ArrayList
-        al_NInitial = LoadStochastic_MALE_N(str_Scen)
-        al_NFinal = LoadStochastic_FEMALE_N(str_Scen)
+        Dim al_MaleN As ArrayList
+        Dim al_FemaleN As ArrayList
+        al_MaleN = LoadStochastic_MALE_N(str_Scen)
+        al_FemaleN = LoadStochastic_FEMALE_N(str_Scen)
         'assign the values
-        If al_NInitial.Count > 0 And al_NFinal.Count > 0 Then
+        If al_MaleN.Count > 0 And al_FemaleN.Count > 0 Then
             ' If either list is empty, both reference arguments keep whatever value the caller
             ' passed in.
-            i_NInitial = CInt(al_NInitial(0)) + CInt(al_NFinal(0))
-            dbl_NFinal = CDbl(al_NInitial(al_NInitial.Count - 1)) + CDbl(al_NFinal(al_NFinal.Count - 1))
+            i_NInitial = CInt(al_MaleN(0)) + CInt(al_FemaleN(0))
+            dbl_NFinal = CDbl(al_MaleN(al_MaleN.Count - 1)) + CDbl(al_FemaleN(al_FemaleN.Count - 1))
         End If
     End Sub
 
@@ -658,26 +658,26 @@ Partial Friend NotInheritable Class SingleSpeciesForm
                 End If
                 Call IProgressBar_Increment(10)
                 'get actual mortality
-                Dim arMI As ArrayList = Nothing
-                Dim arFI As ArrayList = Nothing
-                ' arMI and arFI are filled here by reference and consumed by
-                ' ExtractMaleFemaleData. The mortality step must therefore run first.
-                Call ExtractMortalityWindow(extractedStudbookImporter, arMI, arFI)
+                Dim al_AtRiskMaleQx As ArrayList = Nothing
+                Dim al_AtRiskFemaleQx As ArrayList = Nothing
+                ' al_AtRiskMaleQx and al_AtRiskFemaleQx are filled here by reference and
+                ' consumed by ExtractMaleFemaleData. The mortality step must therefore run first.
+                Call ExtractMortalityWindow(extractedStudbookImporter, al_AtRiskMaleQx, al_AtRiskFemaleQx)
                 Call IProgressBar_Increment(10)
                 'get actual offspring, ases, sexindex and bsr
-                Dim arFIAGE As ArrayList = Nothing
-                Dim arFINST As ArrayList = Nothing
-                Dim arFecIndexSex As ArrayList = Nothing
+                Dim al_MaleBred As ArrayList = Nothing
+                Dim al_FemalePBreed As ArrayList = Nothing
+                Dim al_AtRiskFemaleBreed As ArrayList = Nothing
                 ' The fecundity lists filled here also feed ExtractMaleFemaleData, so this step
                 ' must stay ahead of that call.
-                Call ExtractFecundityWindow(extractedStudbookImporter, arFIAGE, arFINST, arFecIndexSex)
+                Call ExtractFecundityWindow(extractedStudbookImporter, al_MaleBred, al_FemalePBreed, al_AtRiskFemaleBreed)
                 Call IProgressBar_Increment(10)
                 'get living population
                 Call ExtractLivingPopulation(extractedStudbookImporter)
                 Call IProgressBar_Increment(10)
                 'get actual male, actual female, model male, model female data
-                Call ExtractMaleFemaleData(arMI, arFI,
-                                             arFIAGE, arFINST, arFecIndexSex,
+                Call ExtractMaleFemaleData(al_AtRiskMaleQx, al_AtRiskFemaleQx,
+                                             al_MaleBred, al_FemalePBreed, al_AtRiskFemaleBreed,
                                              extractedStudbookImporter)
                 Call IProgressBar_Increment(10)
                 'get actual and model offspring
