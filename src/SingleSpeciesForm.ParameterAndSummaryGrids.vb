@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
         dg_GenSummary.Item(13, 0) = "SD (F final)"
 
 
-        ' All values are loaded for every scenario, even when the stochastic option turns out to
+        ' All values are loaded for every scenario, even when the genetics option turns out to
         ' be off.
         For i = 0 To cmbx_APGScenSelect.Items.Count - 1
             Dim str_Scen As String = CType(cmbx_APGScenSelect.Items(i), String)
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             dg_GenSummary.Item(1, i + 1) = NumbRuns
 
             ' Every value cell starts as "---". Only the option checks below replace it, so with
-            ' stochastic output off only years and runs are shown.
+            ' genetics output off only years and runs are shown.
             dg_GenSummary.Item(2, i + 1) = "---"
             dg_GenSummary.Item(3, i + 1) = "---"
             dg_GenSummary.Item(4, i + 1) = "---"
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class SingleSpeciesForm
             If str_MO_Genetics = "ON" Then
                 dg_GenSummary.Item(2, i + 1) = StringFunctions.AesthicRounder(Initial_GD)
                 dg_GenSummary.Item(3, i + 1) = StringFunctions.AesthicRounder(FinalGD)
-                ' Each SD row needs both the stochastic and the SD options to be "ON".
+                ' Each SD row needs both the genetics and the SD options to be "ON".
                 If str_MO_Stdev = "ON" Then
                     dg_GenSummary.Item(4, i + 1) = StringFunctions.AesthicRounder(SD_GD_final)
                 End If
