@@ -30,7 +30,7 @@ Friend NotInheritable Class SaveFunctions
             For i_Row = 0 To dt.Rows.Count - 1
                 For i_Col = i_ColStart To i_ColEnd
                     ' DataGrid.Item takes the row first, then the column.
-                    writer.WriteLine(If(IsDBNull(grid.Item(i_Row, i_Col)), "", CStr(grid.Item(i_Row, i_Col))))
+                    writer.WriteLine(SafeString(grid.Item(i_Row, i_Col)))
                 Next
             Next
         Finally
